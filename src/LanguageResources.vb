@@ -1,0 +1,187 @@
+Imports System.Collections.ObjectModel
+Imports System.Xml
+
+Module LanguageResources
+#Region "Languages"
+Public LanguageName, ZalvaraLockDialogText, ErrorDialogText, TitleText, ConfigValueOne, ConfigValueTwo, ConfigValueThree, ConfigValueFour, ConfigValueSix, ConfigValueFive, ConfigValueTwelve, ConfigValueThirteen, ConfigValueFourteen, ConfigValueEight, ConfigValueSeven, ConfigValueNine, ConfigValueTen, ConfigValueEleven, PersonalStatusText, DatabaseStatusText, SitesStatusText, DatabaseVersionStatusText, NodeText, ConfigValueFifteen, ConfigValueSixteen, ConfigValueSeventeen, ConfigValueEighteen, LockButtonText, UnlockButtonText As String
+
+    ''' <summary>
+    ''' Every tag read below must exist in the loaded file. GetElementsByTagName(...).Item(0)
+    ''' returns Nothing for a missing tag, and InnerText then throws outside any Try. A missing
+    ''' built-in file also throws from Load.
+    ''' </summary>
+    Public Sub LoadLanguage()
+
+        'Language
+10: Dim languageCode As String = CType(My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Zalvara\SiteLocker", "Language", "eng"), String)
+20: Dim xmlDoc As New XmlDocument
+
+            If languageCode = "ita" Then
+        30: xmlDoc.Load(My.Application.Info.DirectoryPath & "\lang\ita.xml")
+        40: LanguageName = "Italiano"
+            ElseIf languageCode = "eng" Then
+        50: xmlDoc.Load(My.Application.Info.DirectoryPath & "\lang\eng.xml")
+        60: LanguageName = "English"
+            ElseIf languageCode = "spa" Then
+        70: xmlDoc.Load(My.Application.Info.DirectoryPath & "\lang\spa.xml")
+        80: LanguageName = "Español"
+            ElseIf languageCode = "fra" Then
+        90: xmlDoc.Load(My.Application.Info.DirectoryPath & "\lang\fra.xml")
+        100: LanguageName = "Français"
+            ElseIf languageCode = "ger" Then
+        110: xmlDoc.Load(My.Application.Info.DirectoryPath & "\lang\ger.xml")
+        120: LanguageName = "Deutsch"
+            ElseIf languageCode = "por" Then
+        130: xmlDoc.Load(My.Application.Info.DirectoryPath & "\lang\por.xml")
+        140: LanguageName = "Português"
+            Else
+
+                ' Any code other than the six built-in ones is looked up in the lang folder. A
+                ' missing registry key makes GetValue return Nothing, which also lands here. A
+                ' missing value returns "eng".
+                Dim languageFiles As ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetFiles(My.Application.Info.DirectoryPath & "\lang", FileIO.SearchOption.SearchTopLevelOnly, "*.xml")
+            If languageFiles.Count > 0 Then
+
+                'Try to read the custom language file
+                Try
+145:                For index = 0 To languageFiles.Count - 1
+
+146:                    xmlDoc.Load(languageFiles(index))
+                    ' The code is the last seven characters of the path minus the extension. For
+                    ' example "...\lang\nld.xml" gives "nld.xml", and removing four characters
+                    ' from index 3 leaves "nld". File names therefore need a three-letter code
+                    ' before ".xml".
+                    Dim fileCode As String = languageFiles(index).Remove(0, languageFiles(index).Length - 7)
+                    fileCode = fileCode.Remove(3, 4)
+
+                    If languageCode = fileCode Then
+147:                    xmlDoc.Load(languageFiles(index))
+                        ' A custom file must carry an info_language element. Without it, InnerText
+                        ' on Nothing throws, and the Catch below falls back to English.
+                        LanguageName = xmlDoc.GetElementsByTagName("info_language").Item(0).InnerText
+                        Exit For
+                    End If
+
+148:            Next
+                Catch ex As Exception
+
+                    ' Any exception during the scan lands here, from an unreadable XML file, a
+                    ' short file name or a missing info_language tag. The English file is then
+                    ' loaded instead.
+                    MessageBox.Show("Cannot load the language. English language will set as default", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+149:                xmlDoc.Load(My.Application.Info.DirectoryPath & "\lang\eng.xml")
+                    LanguageName = "English"
+
+                End Try
+
+            End If
+            End If
+
+
+        'Main Dialog
+150:    aq.__n8a8de823d5ed3e12746a62ef.Text = xmlDoc.GetElementsByTagName("menu_file").Item(0).InnerText
+160:    aq.__nbbf3f11cb5b43e700273a78d.Text = xmlDoc.GetElementsByTagName("menu_database").Item(0).InnerText
+170:    aq.__n380918b946a526640a40df5d.Text = xmlDoc.GetElementsByTagName("menu_exit").Item(0).InnerText
+
+180:    aq.__n5feceb66ffc86f38d952786c.Text = xmlDoc.GetElementsByTagName("menu_website").Item(0).InnerText
+190:    aq.__nd4735e3a265e16eee03f5971.Text = xmlDoc.GetElementsByTagName("menu_forum").Item(0).InnerText
+200:    aq.__n6b86b273ff34fce19d6b804e.Text = xmlDoc.GetElementsByTagName("menu_info").Item(0).InnerText
+
+210:    aq.__nb6b0b94b1eeca3d159f819eb.Text = xmlDoc.GetElementsByTagName("options_title").Item(0).InnerText
+220:    aq.__na15404e63ce3f42a39088771.Text = xmlDoc.GetElementsByTagName("text_websitelink").Item(0).InnerText
+230:    aq.__n62b67e1f685b7fef51102005.Text = xmlDoc.GetElementsByTagName("button_lock").Item(0).InnerText
+        ' LockButtonText and this button both read button_lock, so the stored text and the button
+        ' label match after loading.
+        LockButtonText = xmlDoc.GetElementsByTagName("button_lock").Item(0).InnerText
+240:    aq.__n3330e5ba53cb09ab97dd287a.Text = xmlDoc.GetElementsByTagName("button_lockplus").Item(0).InnerText
+250:    aq.__nb4fe151e413445357b1c0935.Text = xmlDoc.GetElementsByTagName("button_unlock").Item(0).InnerText
+        ' UnlockButtonText holds the same button_unlock text that is set on both unlock buttons.
+        UnlockButtonText = xmlDoc.GetElementsByTagName("button_unlock").Item(0).InnerText
+260:    aq.__n09fc96082d34c2dfc1295d92.Text = xmlDoc.GetElementsByTagName("button_import").Item(0).InnerText
+270:    aq.__nbb7208bc9b5d7c04f1236a82.Text = xmlDoc.GetElementsByTagName("button_export").Item(0).InnerText
+
+280:    SiteLockForm.SaveButton.Text = xmlDoc.GetElementsByTagName("button_save").Item(0).InnerText
+
+290:    aq.__nee17b0047b7589b9069938d8.Text = xmlDoc.GetElementsByTagName("button_unlock").Item(0).InnerText
+300:    aq.__ncdf652152e3cd5a51823e2e8.Text = xmlDoc.GetElementsByTagName("button_edit").Item(0).InnerText
+310:    aq.__n6534cd9a60e19083c305bbc0.Text = xmlDoc.GetElementsByTagName("button_report").Item(0).InnerText
+
+320:    SitesStatusText = xmlDoc.GetElementsByTagName("status_sites").Item(0).InnerText
+330:    PersonalStatusText = xmlDoc.GetElementsByTagName("status_personal").Item(0).InnerText
+340:    DatabaseStatusText = xmlDoc.GetElementsByTagName("status_database").Item(0).InnerText
+350:    DatabaseVersionStatusText = xmlDoc.GetElementsByTagName("status_databaseversion").Item(0).InnerText
+        ErrorDialogText = xmlDoc.GetElementsByTagName("dialog_error").Item(0).InnerText
+        ZalvaraLockDialogText = xmlDoc.GetElementsByTagName("dialog_zalvara_lock").Item(0).InnerText
+
+        '' Custom Text
+        TitleText = xmlDoc.GetElementsByTagName(ErrorMessages.la()).Item(0).InnerText
+        ' Tag names come from ErrorMessages methods, so each one must name a tag present in every
+        ' language file.
+        ConfigValueOne = xmlDoc.GetElementsByTagName(ErrorMessages.lb()).Item(0).InnerText
+        ConfigValueTwo = xmlDoc.GetElementsByTagName(ErrorMessages.lc()).Item(0).InnerText
+        ConfigValueThree = xmlDoc.GetElementsByTagName(ErrorMessages.ld()).Item(0).InnerText
+        ConfigValueFour = xmlDoc.GetElementsByTagName(ErrorMessages.le()).Item(0).InnerText
+        ConfigValueFive = xmlDoc.GetElementsByTagName(ErrorMessages.lf()).Item(0).InnerText
+        ConfigValueSix = xmlDoc.GetElementsByTagName(ErrorMessages.lg()).Item(0).InnerText
+        ConfigValueSeven = xmlDoc.GetElementsByTagName(ErrorMessages.lh()).Item(0).InnerText
+        ConfigValueEight = xmlDoc.GetElementsByTagName(ErrorMessages.li()).Item(0).InnerText
+        ConfigValueNine = xmlDoc.GetElementsByTagName(ErrorMessages.lj()).Item(0).InnerText
+        ConfigValueTen = xmlDoc.GetElementsByTagName(ErrorMessages.lk()).Item(0).InnerText
+        ConfigValueEleven = xmlDoc.GetElementsByTagName(ErrorMessages.ll()).Item(0).InnerText
+        ' The lj, lk and lm tags are each shared by several controls. Changing one of those
+        ' translations relabels all of them.
+        My.Forms.aq.__nef2d127de37b942baad06145.Text = xmlDoc.GetElementsByTagName(ErrorMessages.lj()).Item(0).InnerText
+        My.Forms.aq.__ne7f6c011776e8db7cd330b54.Text = xmlDoc.GetElementsByTagName(ErrorMessages.lm()).Item(0).InnerText
+        My.Forms.aq.__n7902699be42c8a8e46fbbb45.Text = xmlDoc.GetElementsByTagName(ErrorMessages.lk()).Item(0).InnerText
+        My.Forms.aq.__n2c624232cdd221771294dfbb.Text = xmlDoc.GetElementsByTagName(ErrorMessages.ln()).Item(0).InnerText
+        My.Forms.aq.__n19581e27de7ced00ff1ce50b.Text = xmlDoc.GetElementsByTagName(ErrorMessages.lo()).Item(0).InnerText
+        My.Forms.ao.__ndabd3aff769f07eb2965401e.Text = xmlDoc.GetElementsByTagName(ErrorMessages.lp()).Item(0).InnerText
+        My.Forms.ao.__nb4fe151e413445357b1c0935.Text = xmlDoc.GetElementsByTagName(ErrorMessages.lq()).Item(0).InnerText
+        My.Forms.ao.__ncbe5cfdf7c2118a9c3d78ef1.Text = xmlDoc.GetElementsByTagName(ErrorMessages.lr()).Item(0).InnerText
+        My.Forms.ao.__n62b67e1f685b7fef51102005.Text = xmlDoc.GetElementsByTagName(ErrorMessages.ls()).Item(0).InnerText
+        ' Only the first matching node is used, and any further nodes with this tag are ignored.
+        Dim customTextNodes As XmlNodeList = xmlDoc.GetElementsByTagName(ErrorMessages.lt())
+        NodeText = customTextNodes.Item(0).InnerText
+        ConfigValueTwelve = xmlDoc.GetElementsByTagName(ErrorMessages.lu()).Item(0).InnerText
+        ConfigValueThirteen = xmlDoc.GetElementsByTagName(ErrorMessages.lv()).Item(0).InnerText
+        ConfigValueFourteen = xmlDoc.GetElementsByTagName(ErrorMessages.lw()).Item(0).InnerText
+
+        My.Forms.an.__ncbe5cfdf7c2118a9c3d78ef1.Text = xmlDoc.GetElementsByTagName(ErrorMessages.lx()).Item(0).InnerText
+        My.Forms.an.__ndabd3aff769f07eb2965401e.Text = xmlDoc.GetElementsByTagName(ErrorMessages.ly()).Item(0).InnerText
+        My.Forms.an.__nb4fe151e413445357b1c0935.Text = xmlDoc.GetElementsByTagName(ErrorMessages.lj()).Item(0).InnerText
+        My.Forms.an.__n09fc96082d34c2dfc1295d92.Text = xmlDoc.GetElementsByTagName(ErrorMessages.lm()).Item(0).InnerText
+        My.Forms.an.__nbb7208bc9b5d7c04f1236a82.Text = xmlDoc.GetElementsByTagName(ErrorMessages.lk()).Item(0).InnerText
+        My.Forms.an.__nbbf3f11cb5b43e700273a78d.Text = xmlDoc.GetElementsByTagName(ErrorMessages.lz()).Item(0).InnerText
+        ConfigValueFifteen = xmlDoc.GetElementsByTagName(ErrorMessages.ma()).Item(0).InnerText
+        ConfigValueSixteen = xmlDoc.GetElementsByTagName(ErrorMessages.mb()).Item(0).InnerText
+        ConfigValueSeventeen = xmlDoc.GetElementsByTagName(ErrorMessages.mc()).Item(0).InnerText
+        ConfigValueEighteen = xmlDoc.GetElementsByTagName(ErrorMessages.md()).Item(0).InnerText
+
+        'Add Site
+        My.Forms.SiteLockForm.Text = xmlDoc.GetElementsByTagName(ErrorMessages.me()).Item(0).InnerText
+        ' The same lj tag as ConfigValueNine, with a colon added for use as a field label.
+        My.Forms.SiteLockForm.WebsiteLabel.Text = xmlDoc.GetElementsByTagName(ErrorMessages.lj()).Item(0).InnerText & ":"
+        My.Forms.SiteLockForm.ReasonLabel.Text = xmlDoc.GetElementsByTagName("database_reason").Item(0).InnerText & ":"
+        My.Forms.SiteLockForm.DateLabel.Text = xmlDoc.GetElementsByTagName("database_date").Item(0).InnerText & ":"
+        My.Forms.SiteLockForm.NoteLabel.Text = xmlDoc.GetElementsByTagName("database_notes").Item(0).InnerText & ":"
+        My.Forms.SiteLockForm.ReportButton.Text = xmlDoc.GetElementsByTagName("button_report").Item(0).InnerText
+
+        My.Forms.ap.Text = xmlDoc.GetElementsByTagName("options_title").Item(0).InnerText
+        My.Forms.ap.__n8a8de823d5ed3e12746a62ef.Text = xmlDoc.GetElementsByTagName("button_save").Item(0).InnerText
+        My.Forms.ap.__n41b805ea7ac014e23556e98b.Text = xmlDoc.GetElementsByTagName("options_language").Item(0).InnerText
+
+        ' This must run after SitesStatusText is assigned above, or the label would get Nothing.
+        aq.__n6b161a4056ace4511def9dd1.Text = SitesStatusText
+
+        ' ReadWebsiteCount leaves its result in SharedState.de, which is read straight after. Each
+        ' call must come right before its own label, because the second call replaces the value
+        ' the first one left.
+        WebsiteLocker.ReadWebsiteCount(1)
+        aq.__nba335ee862630ee1ea84607c.Text = PersonalStatusText & " " & SharedState.de
+        WebsiteLocker.ReadWebsiteCount(2)
+        aq.__nbf2a45fe7d9924519a1f82d8.Text = DatabaseStatusText & " " & SharedState.de
+
+    End Sub
+#End Region
+
+End Module

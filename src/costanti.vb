@@ -1,0 +1,15 @@
+Module costanti
+
+    ''' <summary>
+    ''' Shown in the Info form's title and label, replacing the designer text.
+    ''' </summary>
+    Public Const software_version As String = "0.20"
+    Public Const software_name As String = "Zalvara SiteLocker"
+
+    Public varPersonal As Integer = 0
+    Public varObnotoDatabase As Integer = 0
+
+    Public numeroOggetti As String = ""
+
+
+End Module
