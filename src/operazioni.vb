@@ -5,6 +5,8 @@ Module operazioni
     'Funzione che esegue il controllo su se il database degli utenti esiste oppure no
     Public Sub Database_Esistenti()
 
+        My.Computer.FileSystem.CreateDirectory(System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\SiteLocker")
+
         Dim DB_PersonalExist As Boolean = My.Computer.FileSystem.FileExists(System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\SiteLocker\personal_database.db3")
 
         If DB_PersonalExist = False Then
@@ -471,6 +473,7 @@ Module operazioni
         SQLiteCommandC = SQLiteConnectionC.CreateCommand
         SQLiteCommandC.CommandText = "SELECT COUNT(Name) FROM Websites"
         Dim SQLiteDataReaderC As SQLiteDataReader = SQLiteCommandC.ExecuteReader
+        SQLiteDataReaderC.Read()
         Dim numeroOggettiString As String = SQLiteDataReaderC.Item(0)
         SQLiteCommandC.Dispose()
         SQLiteConnectionC.Close()

@@ -16,7 +16,7 @@ Namespace My
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = Global.AboutForm
+            Me.MainForm = Global.SiteLocker.SiteLocker
         End Sub
     End Class
 End Namespace
