@@ -224,7 +224,7 @@ Public Class BloccaPlus
         Catch ex As Exception
 
             ' Duplicates are detected only by the text of the SQLite error message.
-            If ex.Message.ToString().Contains("column Name is not unique") Then
+            If ex.Message.ToString().Contains("UNIQUE constraint failed: Websites.Name") Then
 
                 MessageBox.Show(languages.varInList)
 
@@ -305,7 +305,7 @@ Public Class BloccaPlus
 
         Catch ex As Exception
 
-            If ex.Message.ToString().Contains("column Name is not unique") Then
+            If ex.Message.ToString().Contains("UNIQUE constraint failed: Websites.Name") Then
 
                 MessageBox.Show(languages.varInList)
 

@@ -50,7 +50,7 @@ Module languages
             ' fails with a NullReferenceException.
             If lang_files.Count > 0 Then
                 Try
-                    For i As Integer = 1 To lang_files.Count
+                    For i As Integer = 0 To lang_files.Count - 1
                         ' Every file is parsed while scanning, so any malformed XML in the folder
                         ' jumps to the Catch and forces English.
                         langdoc.Load(lang_files(i))

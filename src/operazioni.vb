@@ -124,7 +124,7 @@ Module operazioni
         Try
             SQLiteCommandDB2.ExecuteNonQuery()
         Catch ex As Exception
-            If ex.Message.ToString.Contains("column Name is not unique") = True Then
+            If ex.Message.ToString.Contains("UNIQUE constraint failed: Websites.Name") = True Then
                 MessageBox.Show(varInList)
             ElseIf ex.Message.ToString.Contains("database is locked") = True Then
                 MessageBox.Show(varDatabaseOccupato)
@@ -241,7 +241,7 @@ Module operazioni
                 'Modifica il file Hosts
                 ModificaHosts(product2(0))
             Catch ex As Exception
-                If ex.Message.ToString.Contains("column Name is not unique") = True Then
+                If ex.Message.ToString.Contains("UNIQUE constraint failed: Websites.Name") = True Then
 
                 Else
                     If ex.Message.ToString.Contains("database is locked") = True Then
@@ -294,7 +294,7 @@ Module operazioni
                 'Modifica il file Hosts
                 ModificaHosts(SminuzzaFileImport(1))
             Catch ex As Exception
-                If ex.Message.ToString.Contains("column Name is not unique") = True Then
+                If ex.Message.ToString.Contains("UNIQUE constraint failed: Websites.Name") = True Then
 
                 Else
                     If ex.Message.ToString.Contains("database is locked") = True Then
@@ -333,7 +333,7 @@ Module operazioni
                 'Modifica il file Hosts
                 ModificaHosts(contenutoFile(i))
             Catch ex As Exception
-                If ex.Message.ToString.Contains("column Name is not unique") = True Then
+                If ex.Message.ToString.Contains("UNIQUE constraint failed: Websites.Name") = True Then
 
                 Else
                     If ex.Message.ToString.Contains("database is locked") = True Then
@@ -529,6 +529,7 @@ Module operazioni
                     BloccaPlus.chkTCookies.Checked = False
                 End If
 
+                BloccaPlus.sltDate.MaxDate = DateTimePicker.MaximumDateTime
                 BloccaPlus.sltDate.Value = datablocco
 
                 BloccaPlus.txtNote.Text = noteblocco
@@ -641,7 +642,7 @@ Module operazioni
                         SQLiteCommandX.Dispose()
                         SQLiteConnectionW.Close()
                     Catch ex As Exception
-                        If ex.Message.ToString.Contains("column Name is not unique") = True Then
+                        If ex.Message.ToString.Contains("UNIQUE constraint failed: Websites.Name") = True Then
 
                         Else
                             MessageBox.Show(ex.Message)
