@@ -1,9 +1,12 @@
 Imports System.IO
+Imports System.Data.SQLite
+Imports Microsoft.Win32
 Imports NUnit.Framework
 
 ''' <summary>
 ''' Gives the whole run its own data folder (ApplicationData follows XDG_CONFIG_HOME under Mono)
-''' and a hosts file at the path the program computes, /drivers/etc/hosts.
+''' a hosts file at the path the program computes, /drivers/etc/hosts, and the default
+''' language.
 ''' </summary>
 <SetUpFixture> Public Class Setup
 
@@ -17,8 +20,31 @@ Imports NUnit.Framework
         Return Path.Combine(folder, "Zalvara", "SiteLocker")
     End Function
 
+    Public Shared Function PersonalDatabase() As String
+        Return Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Zalvara", "SiteLocker", "personal_database.db3")
+    End Function
+
+    ''' <summary>The personal list's row for a site as "Name|Status|Reason|Date|Note", or Nothing.</summary>
+    Public Shared Function Row(site As String) As String
+        Using connection As New SQLiteConnection("Data Source=" & PersonalDatabase())
+            connection.Open()
+            Dim command As SQLiteCommand = connection.CreateCommand()
+            command.CommandText = "SELECT Name, Status, Reason, Date, Note FROM Websites WHERE Name=@Name"
+            command.Parameters.AddWithValue("@Name", site)
+            Using reader As SQLiteDataReader = command.ExecuteReader()
+                If Not reader.Read() Then Return Nothing
+                Return String.Join("|", Enumerable.Range(0, 5).Select(Function(i) reader.GetValue(i).ToString()))
+            End Using
+        End Using
+    End Function
+
+    Public Shared Function HostsLine(site As String) As String
+        Return "127.0.0.1 " & site & " # Zalvara SiteLocker"
+    End Function
+
     <OneTimeSetUp> Public Sub Prepare()
         NewDataFolder()
+        Registry.LocalMachine.CreateSubKey("Software\Zalvara\SiteLocker").DeleteValue("Language", False)
         Directory.CreateDirectory(Path.GetDirectoryName(HostsFile))
         File.WriteAllText(HostsFile, "127.0.0.1 localhost")
     End Sub
