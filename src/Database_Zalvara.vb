@@ -180,11 +180,11 @@ Public Class Database_Zalvara
         If stemp = "1" Then
             ' Throws if the image file is missing under StartupPath\banner. Nothing here catches
             ' it, so the exception leaves the Load handler.
-            Dim picture As Bitmap = New Bitmap(Application.StartupPath & "\banner\backup-restore-en.jpg")
+            Dim picture As Bitmap = New Bitmap(Path.Combine(Application.StartupPath, "banner", "backup-restore-en.jpg"))
             paginabanner = "http://www.vendor.example/backup-restore.php"
             banner_Zalvara.Image = picture
         ElseIf stemp = "2" Then
-            Dim picture1 As Bitmap = New Bitmap(Application.StartupPath & "\banner\hekapad-en.jpg")
+            Dim picture1 As Bitmap = New Bitmap(Path.Combine(Application.StartupPath, "banner", "hekapad-en.jpg"))
             paginabanner = "http://www.vendor.example/notepad.php"
             banner_Zalvara.Image = picture1
 

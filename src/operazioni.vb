@@ -475,6 +475,7 @@ Module operazioni
         Dim SQLiteDataReaderC As SQLiteDataReader = SQLiteCommandC.ExecuteReader
         SQLiteDataReaderC.Read()
         Dim numeroOggettiString As String = SQLiteDataReaderC.Item(0)
+        SQLiteDataReaderC.Close()
         SQLiteCommandC.Dispose()
         SQLiteConnectionC.Close()
 
@@ -623,7 +624,7 @@ Module operazioni
                         SQLiteCommandX = SQLiteConnectionW.CreateCommand
                         SQLiteCommandX.CommandText = "SELECT * FROM Websites WHERE Name =@Name"
                         SQLiteCommandX.Parameters.AddWithValue("@Name", product2(0))
-                        Dim Risultato As Integer = SQLiteCommandX.ExecuteNonQuery()
+                        Dim Risultato As Integer = If(SQLiteCommandX.ExecuteScalar() Is Nothing, 0, 1)
                         If Risultato = 0 Then
 
                             Dim SQLiteCommandY As SQLiteCommand = SQLiteConnectionW.CreateCommand
