@@ -10,5 +10,6 @@ grep -q "www.zalvara.example" /etc/hosts || echo "127.0.0.1 www.zalvara.example 
 dotnet build stubs/ZalvaraServer/ZalvaraServer.vbproj
 dotnet build src/SiteLocker.vbproj
 mono stubs/ZalvaraServer/bin/Debug/net48/ZalvaraServer.exe stubs/ZalvaraServer/data > stubs/ZalvaraServer/server.log 2>&1 &
-trap 'kill $!' EXIT
+server=$!
+trap 'kill $server' EXIT
 MONO_IOMAP=all xvfb-run -a -s "-screen 0 1024x768x24" mono src/bin/Debug/net48/SiteLocker.exe

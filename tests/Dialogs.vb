@@ -30,25 +30,42 @@ Public Class MessageBoxes
 End Class
 
 ''' <summary>
-''' Runs an action once on the first open form that matches, from a WinForms timer, so a test can
-''' fill in and close a modal dialog that the program shows.
+''' Runs an action once on a dialog as soon as it is shown, inside the dialog's own message loop,
+''' so a test can fill in and close a modal dialog that the program shows.
 ''' </summary>
 Public Class WhenShown
 
-    Private WithEvents Clock As New Timer With {.Interval = 100}
-    Private ReadOnly Match As Func(Of Form, Boolean)
+    Private ReadOnly Dialog As Form
     Private ReadOnly Action As Action(Of Form)
 
-    Public Sub New(match As Func(Of Form, Boolean), action As Action(Of Form))
-        Me.Match = match
+    Public Sub New(dialog As Form, action As Action(Of Form))
+        Me.Dialog = dialog
         Me.Action = action
-        Clock.Start()
+        AddHandler dialog.VisibleChanged, AddressOf Dialog_VisibleChanged
     End Sub
 
-    ''' <summary>Accepts Mono's file dialog with the file name the program set on it.</summary>
-    Public Shared Function FileDialog(buttonText As String) As WhenShown
-        Return New WhenShown(Function(f) Button(f, buttonText) IsNot Nothing, Sub(f) Button(f, buttonText).PerformClick())
-    End Function
+    Private Sub Dialog_VisibleChanged(sender As Object, e As EventArgs)
+        If Dialog.Visible Then
+            RemoveHandler Dialog.VisibleChanged, AddressOf Dialog_VisibleChanged
+            Dialog.BeginInvoke(Sub() Action(Dialog))
+        End If
+    End Sub
+
+    ''' <summary>Accepts Mono's file dialog, which is not a form of the program, with the file name set on it.</summary>
+    Public Shared Sub FileDialog(buttonText As String)
+        Dim clock As New Timer With {.Interval = 100}
+        AddHandler clock.Tick, Sub()
+                                   For Each shown As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       Dim accept As Button = Button(shown, buttonText)
+                                       If accept IsNot Nothing Then
+                                           clock.Stop()
+                                           accept.PerformClick()
+                                           Exit Sub
+                                       End If
+                                   Next
+                               End Sub
+        clock.Start()
+    End Sub
 
     Private Shared Function Button(parent As Control, text As String) As Button
         For Each child As Control In parent.Controls
@@ -58,15 +75,5 @@ Public Class WhenShown
         Next
         Return Nothing
     End Function
-
-    Private Sub Clock_Tick(sender As Object, e As EventArgs) Handles Clock.Tick
-        For Each shown As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If shown.Visible AndAlso Match(shown) Then
-                Clock.Stop()
-                Action(shown)
-                Exit Sub
-            End If
-        Next
-    End Sub
 
 End Class

@@ -20,7 +20,7 @@ Imports SiteLocker
 
     <Test> Public Sub Options_ListsTheLanguageFiles_SaveStoresTheChoiceAndReappliesTheTexts()
         Dim listed As New List(Of String)
-        Dim choose As New WhenShown(Function(f) TypeOf f Is Opzioni,
+        Dim choose As New WhenShown(MyProject.Forms.Opzioni,
                                     Sub(f)
                                         Dim options As Opzioni = CType(f, Opzioni)
                                         listed.AddRange(options.combo_scelta_lingua.Items.Cast(Of String))

@@ -71,7 +71,7 @@ Imports SiteLocker
 
     <Test> Public Sub BlockPlus_SavesReasonsDateAndNote_AddsTheHostsLineAndCloses()
         Dim dialog As BloccaPlus = Nothing
-        Dim fill As New WhenShown(Function(f) TypeOf f Is BloccaPlus,
+        Dim fill As New WhenShown(MyProject.Forms.BloccaPlus,
                                   Sub(f)
                                       dialog = CType(f, BloccaPlus)
                                       dialog.txtWebsite.Text = "http://Plus.Example"
@@ -95,7 +95,7 @@ Imports SiteLocker
         MyProject.Forms.BloccaPlus = Nothing
         SelectRow("edit.example")
         Dim shown As String = Nothing
-        Dim fill As New WhenShown(Function(f) TypeOf f Is BloccaPlus,
+        Dim fill As New WhenShown(MyProject.Forms.BloccaPlus,
                                   Sub(f)
                                       Dim dialog As BloccaPlus = CType(f, BloccaPlus)
                                       shown = dialog.txtWebsite.Text & " " & dialog.txtWebsite.Enabled & " " & dialog.chkSpam.Checked

@@ -47,6 +47,8 @@ Imports NUnit.Framework
         Registry.LocalMachine.CreateSubKey("Software\Zalvara\SiteLocker").DeleteValue("Language", False)
         Directory.CreateDirectory(Path.GetDirectoryName(HostsFile))
         File.WriteAllText(HostsFile, "127.0.0.1 localhost")
+        ' The Zalvara window loads its banners from Application.StartupPath: the test runner's folder here.
+        FileIO.FileSystem.CopyDirectory(Path.Combine(TestContext.CurrentContext.TestDirectory, "banner"), Path.Combine(Application.StartupPath, "banner"), True)
     End Sub
 
 End Class
