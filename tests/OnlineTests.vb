@@ -32,8 +32,12 @@ Imports SiteLocker
         Main.Show()
     End Sub
 
+    Private Shared Function ZalvaraConnection() As String
+        Return "Data Source=" & Path.Combine(Path.GetDirectoryName(Setup.PersonalDatabase()), "zalvara_database.db3") & ";Password=YOUR_DATABASE_PASSWORD;"
+    End Function
+
     Private Shared Function ZalvaraDatabase() As SQLiteConnection
-        Dim connection As New SQLiteConnection("Data Source=" & Path.Combine(Path.GetDirectoryName(Setup.PersonalDatabase()), "zalvara_database.db3") & ";Password=YOUR_DATABASE_PASSWORD;")
+        Dim connection As New SQLiteConnection(ZalvaraConnection())
         connection.Open()
         Return connection
     End Function
@@ -52,15 +56,10 @@ Imports SiteLocker
     End Function
 
     <Test> Public Sub Update_MergesANewerSignature_ThenFindsNothingNewer()
-        Using signature As New SQLiteConnection("Data Source=" & Path.Combine(ServerFolder, "signature", "7.s3db"))
-            signature.Open()
-            Dim command As SQLiteCommand = signature.CreateCommand()
-            command.CommandText = "CREATE TABLE Websites(Name TEXT UNIQUE, Status TEXT, Reason TEXT, Date TEXT);" &
-                "INSERT INTO Websites VALUES (@Locked, 'lock', 'Malware', '12/01/2026'), (@Unlocked, 'unlock', 'Spam', '12/02/2026')"
-            command.Parameters.AddWithValue("@Locked", "merged-lock.example")
-            command.Parameters.AddWithValue("@Unlocked", "merged-unlock.example")
-            command.ExecuteNonQuery()
-        End Using
+        Setup.Execute("Data Source=" & Path.Combine(ServerFolder, "signature", "7.s3db"),
+                      "CREATE TABLE Websites(Name TEXT UNIQUE, Status TEXT, Reason TEXT, Date TEXT);" &
+                      "INSERT INTO Websites VALUES (@p0, 'lock', 'Malware', '12/01/2026'), (@p1, 'unlock', 'Spam', '12/02/2026')",
+                      "merged-lock.example", "merged-unlock.example")
         Registry.SetValue(Key, "ZalvaraDatabaseVersion", "6")
         Dim shown As New List(Of String)
         Dim update As New WhenShown(MyProject.Forms.Database_Zalvara,
@@ -97,12 +96,7 @@ Imports SiteLocker
     End Sub
 
     <Test> Public Sub LockButton_TogglesTheSelectedRowsStatusAndRemovesItsHostsLine()
-        Using connection As SQLiteConnection = ZalvaraDatabase()
-            Dim command As SQLiteCommand = connection.CreateCommand()
-            command.CommandText = "INSERT INTO Websites (Name, Status, Reason, Date) VALUES (@Name, 'lock', 'Scam', '12/03/2026')"
-            command.Parameters.AddWithValue("@Name", "toggle.example")
-            command.ExecuteNonQuery()
-        End Using
+        Setup.Execute(ZalvaraConnection, "INSERT INTO Websites (Name, Status, Reason, Date) VALUES (@p0, 'lock', 'Scam', '12/03/2026')", "toggle.example")
         File.AppendAllText(Setup.HostsFile, vbLf & Setup.HostsLine("toggle.example"))
         Dim toggle As New WhenShown(MyProject.Forms.Database_Zalvara,
                                     Sub(f)

@@ -115,15 +115,10 @@ Imports SiteLocker
         Block("listed-import.example")
         Dim folder As String = Path.GetDirectoryName(Setup.PersonalDatabase())
         Dim database As String = Path.Combine(folder, "import.sldb")
-        Using connection As New SQLiteConnection("Data Source=" & database)
-            connection.Open()
-            Dim command As SQLiteCommand = connection.CreateCommand()
-            command.CommandText = "CREATE TABLE Websites(Name TEXT UNIQUE, Status TEXT, Reason TEXT, Date TEXT, Note TEXT);" &
-                "INSERT INTO Websites VALUES (@Name, 'lock', 'Scam', '11/02/2026', 'from sldb'), (@Listed, 'lock', 'Adv', '11/02/2026', '')"
-            command.Parameters.AddWithValue("@Name", "sldb-one.example")
-            command.Parameters.AddWithValue("@Listed", "listed-import.example")
-            command.ExecuteNonQuery()
-        End Using
+        Setup.Execute("Data Source=" & database,
+                      "CREATE TABLE Websites(Name TEXT UNIQUE, Status TEXT, Reason TEXT, Date TEXT, Note TEXT);" &
+                      "INSERT INTO Websites VALUES (@p0, 'lock', 'Scam', '11/02/2026', 'from sldb'), (@p1, 'lock', 'Adv', '11/02/2026', '')",
+                      "sldb-one.example", "listed-import.example")
         Dim records As String = Path.Combine(folder, "import.slpf")
         File.WriteAllText(records, "[1]" & vbLf & "Website=<slpf-one.example>" & vbLf & "LockType=<lock>" & vbLf & "Reasoning=<Spam>" & vbLf & "BlockedDate=<10/01/2026>" & vbLf &
                                    "[2]" & vbLf & "Website=<listed-import.example>" & vbLf & "LockType=<lock>" & vbLf & "Reasoning=<Adv>" & vbLf & "BlockedDate=<10/01/2026>" & vbLf)

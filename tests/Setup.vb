@@ -38,6 +38,19 @@ Imports NUnit.Framework
         End Using
     End Function
 
+    ''' <summary>Runs SQL on a database file, the values bound to @p0, @p1 and so on.</summary>
+    Public Shared Sub Execute(connectionString As String, sql As String, ParamArray values() As String)
+        Using connection As New SQLiteConnection(connectionString)
+            connection.Open()
+            Dim command As SQLiteCommand = connection.CreateCommand()
+            command.CommandText = sql
+            For i As Integer = 0 To values.Length - 1
+                command.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            command.ExecuteNonQuery()
+        End Using
+    End Sub
+
     Public Shared Function HostsLine(site As String) As String
         Return "127.0.0.1 " & site & " # Zalvara SiteLocker"
     End Function
