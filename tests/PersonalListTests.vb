@@ -1,8 +1,5 @@
 Imports System.IO
-Imports System.Data.SQLite
 Imports System.Reflection
-Imports System.Xml
-Imports Microsoft.Win32
 Imports NUnit.Framework
 Imports SiteLocker.My
 Imports SiteLocker
