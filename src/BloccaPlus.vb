@@ -223,6 +223,9 @@ Public Class BloccaPlus
 
         Catch ex As Exception
 
+            mycommand.Dispose()
+            myconnect.Close()
+
             ' Duplicates are detected only by the text of the SQLite error message.
             If ex.Message.ToString().Contains("UNIQUE constraint failed: Websites.Name") Then
 
@@ -304,6 +307,9 @@ Public Class BloccaPlus
 
 
         Catch ex As Exception
+
+            mycommand.Dispose()
+            myconnect.Close()
 
             If ex.Message.ToString().Contains("UNIQUE constraint failed: Websites.Name") Then
 

@@ -6,9 +6,9 @@ Public Class Database_Zalvara
 
     Dim varColonnaOrdinata As Boolean = False
     ''' <summary>
-    ''' Shared by every column: it flips on each header click, so clicking a new column after an
-    ''' ascending sort gives a descending one.
+    ''' The column sorted last: a click on another column starts again from ascending order.
     ''' </summary>
+    Dim varUltimaColonna As Integer
     Private Sub btnSblocca_Click(sender As System.Object, e As System.EventArgs) Handles btnSblocca.Click
         Try
             If lstDatabaseZalvara.SelectedItems.Count = 0 Then
@@ -26,10 +26,10 @@ Public Class Database_Zalvara
                 Select Case lstDatabaseZalvara.SelectedItems(0).SubItems(1).Text
                     Case languages.varStatoBloccato, "lock"
                         varStato = "unlock"
-                        lstDatabaseZalvara.SelectedItems(0).SubItems(1).Text = "unlock"
+                        lstDatabaseZalvara.SelectedItems(0).SubItems(1).Text = languages.varStatoSbloccato
                     Case languages.varStatoSbloccato, "unlock"
                         varStato = "lock"
-                        lstDatabaseZalvara.SelectedItems(0).SubItems(1).Text = "lock"
+                        lstDatabaseZalvara.SelectedItems(0).SubItems(1).Text = languages.varStatoBloccato
                     Case languages.varStatoInattivo, "inactive"
                         varStato = "inactive"
                     Case languages.varStatoChiuso, "dead"
@@ -57,11 +57,17 @@ Public Class Database_Zalvara
                     dbCommand.Dispose()
                     dbConnection.Close()
 
-                    'Rimuovo dal file HOSTS
-                    operazioni.RimuoviSitodaHosts(lstDatabaseZalvara.SelectedItems(0).Text)
+                    'Aggiungo al file HOSTS il sito bloccato, rimuovo quello sbloccato
+                    If varStato = "lock" Then
+                        operazioni.ModificaHosts(lstDatabaseZalvara.SelectedItems(0).Text)
+                    Else
+                        operazioni.RimuoviSitodaHosts(lstDatabaseZalvara.SelectedItems(0).Text)
+                    End If
 
 
                 Catch ex As Exception
+                    dbCommand.Dispose()
+                    dbConnection.Close()
                     MessageBox.Show(ex.Message)
                 End Try
 
@@ -104,8 +110,8 @@ Public Class Database_Zalvara
 
         Try
             ' FocusedItem is Nothing when the selection is cleared. The empty Catch absorbs that
-            ' and leaves the button unchanged. Only localized labels match here, so a row holding
-            ' raw "lock" or "unlock" falls to Case Else and disables the button.
+            ' and leaves the button unchanged. Only localized labels match here, so any other
+            ' status falls to Case Else and disables the button.
             Select Case lstDatabaseZalvara.FocusedItem.SubItems(1).Text
                 Case languages.varStatoBloccato
                     btnSblocca.Enabled = True
@@ -149,6 +155,8 @@ Public Class Database_Zalvara
     Private Sub lstDatabaseZalvara_ColumnClick(sender As Object, e As System.Windows.Forms.ColumnClickEventArgs) Handles lstDatabaseZalvara.ColumnClick
         ' Assigning ListViewItemSorter sorts the list immediately.
         lstDatabaseZalvara.ListViewItemSorter = New ListViewItemComparer(e.Column)
+        If e.Column <> varUltimaColonna Then varColonnaOrdinata = False
+        varUltimaColonna = e.Column
 
         'ordinamento ascendente
         If varColonnaOrdinata = False Then

@@ -52,27 +52,32 @@ Public Class Info
             System.Diagnostics.Process.Start("http://www.vendor.example/sitelocker.php")
         Else
 
-            ' If the host gives no ping reply within 1000 ms, the user sees the no-update text.
-            If My.Computer.Network.Ping("www.vendor.example", 1000) = True Then
-                Dim ver As Integer
-                Dim myHttpWebRequest As System.Net.HttpWebRequest = System.Net.HttpWebRequest.Create("http://www.vendor.example/database/sitelocker/versione.txt")
-                Dim myHttpWebResponse As System.Net.HttpWebResponse
-                myHttpWebResponse = myHttpWebRequest.GetResponse()
-                Dim receviedStream As System.IO.Stream = myHttpWebResponse.GetResponseStream()
-                Using Reader As System.IO.StreamReader = New System.IO.StreamReader(receviedStream)
-                    ver = Reader.ReadToEnd()
-                End Using
+            ' If the host gives no ping reply within 1000 ms, or the check fails, the user sees the
+            ' no-update text.
+            Try
+                If My.Computer.Network.Ping("www.vendor.example", 1000) = True Then
+                    Dim ver As Integer
+                    Dim myHttpWebRequest As System.Net.HttpWebRequest = System.Net.HttpWebRequest.Create("http://www.vendor.example/database/sitelocker/versione.txt")
+                    Dim myHttpWebResponse As System.Net.HttpWebResponse
+                    myHttpWebResponse = myHttpWebRequest.GetResponse()
+                    Dim receviedStream As System.IO.Stream = myHttpWebResponse.GetResponseStream()
+                    Using Reader As System.IO.StreamReader = New System.IO.StreamReader(receviedStream)
+                        ver = Reader.ReadToEnd()
+                    End Using
 
-                If ver > software_version Then
-                    lbl_downloaddisponibile.Text = varDownloadNewVersion
-                    varNewVersion = True
+                    If ver > software_version Then
+                        lbl_downloaddisponibile.Text = varDownloadNewVersion
+                        varNewVersion = True
+                    Else
+                        lbl_downloaddisponibile.Text = varNoNewVersion
+                    End If
+
                 Else
                     lbl_downloaddisponibile.Text = varNoNewVersion
                 End If
-
-            Else
+            Catch ex As Exception
                 lbl_downloaddisponibile.Text = varNoNewVersion
-            End If
+            End Try
 
         End If
 

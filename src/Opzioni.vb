@@ -4,7 +4,8 @@ Imports System.IO
 Public Class Opzioni
     Private Sub Opzioni_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         'Carichiamo lingue disponibili
-        Dim all_lang As System.Collections.ObjectModel.ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetFiles(My.Application.Info.DirectoryPath & "\lang", Microsoft.VisualBasic.FileIO.SearchOption.SearchTopLevelOnly, "*.xml")
+        Dim all_lang As System.Collections.ObjectModel.ReadOnlyCollection(Of String) = New System.Collections.ObjectModel.ReadOnlyCollection(Of String)({})
+        If My.Computer.FileSystem.DirectoryExists(My.Application.Info.DirectoryPath & "\lang") Then all_lang = My.Computer.FileSystem.GetFiles(My.Application.Info.DirectoryPath & "\lang", Microsoft.VisualBasic.FileIO.SearchOption.SearchTopLevelOnly, "*.xml")
 
         Try
             If all_lang.Count > 0 Then
@@ -15,22 +16,25 @@ Public Class Opzioni
                 Dim lang_xml As New Xml.XmlDocument
                 Dim lang As String
                 ' "eng" is used when the Language value is absent.
-                lang = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\SiteLocker\", "Language", "eng")
+                lang = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Zalvara\SiteLocker\", "Language", "eng")
 
                 Dim int_lingue As Int32
                 For int_lingue = 0 To all_lang.Count - 1
-                    lang_xml.Load(all_lang.Item(int_lingue))
-                    ' A file without an info_language element throws here, and the remaining files
-                    ' are not listed.
-                    Me.combo_scelta_lingua.Items.Add(lang_xml.GetElementsByTagName("info_language").Item(0).InnerText)
-                    ' Keeps the last seven characters of the path, then drops ".xml":
-                    ' "...\lang\ita.xml" gives "ita.xml", then "ita". This assumes three-letter
-                    ' file names.
-                    Dim l As String = all_lang.Item(int_lingue).Remove(0, all_lang.Item(int_lingue).Length - 7)
-                    l = l.Remove(3, 4)
-                    If l = lang Then
-                        Me.combo_scelta_lingua.SelectedItem = lang_xml.GetElementsByTagName("info_language").Item(0).InnerText
-                    End If
+                    Try
+                        lang_xml.Load(all_lang.Item(int_lingue))
+                        ' A file without an info_language element throws here and is left out of
+                        ' the list.
+                        Me.combo_scelta_lingua.Items.Add(lang_xml.GetElementsByTagName("info_language").Item(0).InnerText)
+                        ' Keeps the last seven characters of the path, then drops ".xml":
+                        ' "...\lang\ita.xml" gives "ita.xml", then "ita". This assumes three-letter
+                        ' file names.
+                        Dim l As String = all_lang.Item(int_lingue).Remove(0, all_lang.Item(int_lingue).Length - 7)
+                        l = l.Remove(3, 4)
+                        If l = lang Then
+                            Me.combo_scelta_lingua.SelectedItem = lang_xml.GetElementsByTagName("info_language").Item(0).InnerText
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Next
             Else
                 MessageBox.Show("No translation found, re-install Zalvara Backup & Restore", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)

@@ -2,6 +2,8 @@ Public Class SiteLocker
 
     ' Varibile utilizzata per la logica di ordinamento colonne in ListView
     Dim varColonnaOrdinata As Boolean = False
+    ' Ultima colonna ordinata: un clic su un'altra colonna riparte dall'ordine ascendente
+    Dim varUltimaColonna As Integer
 
     Private Sub SiteLocker_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Imposta altezza e titolo
@@ -120,8 +122,10 @@ Public Class SiteLocker
     Private Sub lstElencoSiti_ColumnClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles lstElencoSiti.ColumnClick
         lstElencoSiti.ListViewItemSorter = New ListViewItemComparer(e.Column)
 
-        ' One flag is shared by all columns, so each click flips between ascending and reverse
-        ' order even when the user moves to a different column.
+        ' Each click on the same column flips between ascending and reverse order; a click on
+        ' another column starts again from ascending order.
+        If e.Column <> varUltimaColonna Then varColonnaOrdinata = False
+        varUltimaColonna = e.Column
         If varColonnaOrdinata = False Then
             lstElencoSiti.ListViewItemSorter = New ListViewItemComparer(e.Column)
             varColonnaOrdinata = True

@@ -66,6 +66,8 @@ Module languages
                             varLinguaVisualizzata = langdoc.GetElementsByTagName("info_language").Item(0).InnerText
                             Exit For
                         End If
+                        ' No file carries the code: English, as in the Catch below.
+                        If i = lang_files.Count - 1 Then Throw New FileNotFoundException(registro)
                     Next
                 Catch ex As Exception
                     ' This message is fixed in English because no translation could be loaded.

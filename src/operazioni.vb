@@ -79,8 +79,8 @@ Module operazioni
 
         Loop
 
+        SQLiteDataReaderData.Close()
         SQLiteCommandData.Dispose()
-        SQLiteCommandData.Connection.Close()
 
         SQLiteConnectionData.Close()
 
@@ -128,8 +128,14 @@ Module operazioni
                 MessageBox.Show(varInList)
             ElseIf ex.Message.ToString.Contains("database is locked") = True Then
                 MessageBox.Show(varDatabaseOccupato)
+                SQLiteCommandDB2.Dispose()
+                SQLiteConnectionDB2.Close()
+                Exit Sub
             Else
                 MessageBox.Show(ex.Message)
+                SQLiteCommandDB2.Dispose()
+                SQLiteConnectionDB2.Close()
+                Exit Sub
             End If
         End Try
         SQLiteCommandDB2.Dispose()
@@ -248,7 +254,7 @@ Module operazioni
                         MessageBox.Show(varDatabaseOccupato)
                         SQLiteCommandDB8.Dispose()
                         SQLiteConnectionDB8.Close()
-                        Exit Sub
+                        Exit Do
                     Else
                         MessageBox.Show(ex.Message)
                     End If
@@ -257,6 +263,7 @@ Module operazioni
             SQLiteCommandDB8.Dispose()
             SQLiteConnectionDB8.Close()
         Loop
+        SQLiteDataReaderDB4.Close()
         SQLiteCommandDB4.Dispose()
         SQLiteConnectionDB4.Close()
 
@@ -382,7 +389,10 @@ Module operazioni
         End If
         Dim ModificaHosts As String
         ModificaHosts = My.Computer.FileSystem.ReadAllText(System.Environment.GetFolderPath(Environment.SpecialFolder.System) & "\drivers\etc\hosts")
-        If ModificaHosts.Contains("127.0.0.1 " & valoreSitoWeb) Then
+        If ModificaHosts.Contains("127.0.0.1 " & valoreSitoWeb & " # Zalvara SiteLocker") Then
+            If ControlloHostsAttributes = True Then
+                System.IO.File.SetAttributes(System.Environment.GetFolderPath(Environment.SpecialFolder.System) & "\drivers\etc\hosts", System.IO.FileAttributes.ReadOnly)
+            End If
             Exit Sub
         Else
             My.Computer.FileSystem.WriteAllText(System.Environment.GetFolderPath(Environment.SpecialFolder.System) & "\drivers\etc\hosts", Environment.NewLine & "127.0.0.1 " & valoreSitoWeb & " # Zalvara SiteLocker", True)
@@ -429,7 +439,7 @@ Module operazioni
         End If
         Dim ModificaHosts As String
         ModificaHosts = My.Computer.FileSystem.ReadAllText(System.Environment.GetFolderPath(Environment.SpecialFolder.System) & "\drivers\etc\hosts")
-        If ModificaHosts.Contains("127.0.0.1 " & valoreSitoWeb) Then
+        If ModificaHosts.Contains("127.0.0.1 " & valoreSitoWeb & " # Zalvara SiteLocker") Then
             ModificaHosts = ModificaHosts.Replace("127.0.0.1 " & valoreSitoWeb & " # Zalvara SiteLocker", "")
             MessageBox.Show(varUnlocked)
         Else
@@ -576,6 +586,7 @@ Module operazioni
             varPersonal += 1
         Loop
 
+        SQLiteDataReaderDB.Close()
         SQLiteCommandDB.Dispose()
         SQLiteConnectionDB.Close()
 
@@ -605,7 +616,7 @@ Module operazioni
                 Dim SQLiteConnectionUpdate As SQLiteConnection = New SQLiteConnection()
                 Dim SQLiteConnectionW As SQLiteConnection = New SQLiteConnection()
                 Dim SQLiteCommand As SQLiteCommand
-                Dim SQLiteCommandX As SQLiteCommand
+                Dim SQLiteCommandX As New SQLiteCommand
                 SQLiteConnectionUpdate.ConnectionString = "Data Source=" & System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\SiteLocker\update.db3;"
                 SQLiteConnectionUpdate.Open()
                 SQLiteCommand = SQLiteConnectionUpdate.CreateCommand
@@ -653,6 +664,7 @@ Module operazioni
                     End Try
                 Loop
 
+                SQLiteDataReader.Close()
                 SQLiteCommand.Dispose()
                 SQLiteConnectionUpdate.Close()
 
