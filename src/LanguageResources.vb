@@ -61,13 +61,15 @@ Public LanguageName, ZalvaraLockDialogText, ErrorDialogText, TitleText, ConfigVa
                         LanguageName = xmlDoc.GetElementsByTagName("info_language").Item(0).InnerText
                         Exit For
                     End If
+                    ' No file carries the code: English, as in the Catch below.
+                    If index = languageFiles.Count - 1 Then Throw New System.IO.FileNotFoundException(languageCode)
 
 148:            Next
                 Catch ex As Exception
 
                     ' Any exception during the scan lands here, from an unreadable XML file, a
-                    ' short file name or a missing info_language tag. The English file is then
-                    ' loaded instead.
+                    ' short file name, a missing info_language tag or a code that no file carries.
+                    ' The English file is then loaded instead.
                     MessageBox.Show("Cannot load the language. English language will set as default", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 149:                xmlDoc.Load(My.Application.Info.DirectoryPath & "\lang\eng.xml")
                     LanguageName = "English"

@@ -135,6 +135,8 @@ Public Class SiteLockForm
             ' locked database jumps to Catch and skips it.
             WebsiteLocker.AddHostsEntry(WebsiteInput.Text)
         Catch ex As Exception
+            tmpConnection.Dispose()
+            DBConnection.Close()
             ' Errors are told apart by the SQLite message text; a duplicate Name shows its own
             ' message.
             If ex.Message.ToString().Contains("column Name is not unique") Then
@@ -181,6 +183,8 @@ Public Class SiteLockForm
             tmpConnection.Dispose()
             DBConnection.Close()
         Catch ex As Exception
+            tmpConnection.Dispose()
+            DBConnection.Close()
             If ex.Message.ToString().Contains("column Name is not unique") Then
                 MessageBox.Show(LanguageResources.ConfigValueTwo)
             Else

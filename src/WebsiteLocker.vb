@@ -65,8 +65,8 @@ Module WebsiteLocker
             Formprincipale.ListView1.Items.Add(item)
             SharedState.dc += 1
         Loop
+        rd.Close()
         cmd.Dispose()
-        cmd.Connection.Close()
         cnn.Close()
 
         'Show the total websites
@@ -120,8 +120,14 @@ Module WebsiteLocker
                 MessageBox.Show(LanguageResources.ConfigValueTwo)
             ElseIf (ex.Message.ToString.Contains(ErrorMessages.mr())) Then
                 MessageBox.Show(LanguageResources.ConfigValueEleven)
+                cmd.Dispose()
+                cnn.Close()
+                Return
             Else
                 MessageBox.Show(ex.Message)
+                cmd.Dispose()
+                cnn.Close()
+                Return
             End If
         End Try
 
@@ -232,7 +238,7 @@ Module WebsiteLocker
                     MessageBox.Show(LanguageResources.ConfigValueEleven)
                     cmd.Dispose()
                     cnn.Close()
-                    Return
+                    Exit While
                 Else
                     MessageBox.Show(ex.Message)
                 End If
@@ -240,6 +246,7 @@ Module WebsiteLocker
             cmd.Dispose()
             cnn.Close()
         End While
+        rd2.Close()
         cmd2.Dispose()
         cnn2.Close()
     End Sub
@@ -359,6 +366,11 @@ Module WebsiteLocker
 #Region "Hosts File Managment"
 
     Public Sub AddHostsEntry(ByVal Value As String)
+        'Accept a single host name only, with no spaces or line breaks
+        If Not operazioni.NomeHostValido(Value) Then
+            Exit Sub
+        End If
+
         'Open the hosts file
         Dim noreadonly As Boolean = False
         Dim hostsattributes As FileAttributes
@@ -371,11 +383,11 @@ Module WebsiteLocker
         End If
 
         Dim HostFile As String = My.Computer.FileSystem.ReadAllText(Environment.GetFolderPath(Environment.SpecialFolder.System) + ErrorMessages.mw())
-        If HostFile.Contains(ErrorMessages.my() + Value) = False Then
+        If HostFile.Contains(ErrorMessages.my() + Value + ErrorMessages.mz()) = False Then
             My.Computer.FileSystem.WriteAllText(Environment.GetFolderPath(Environment.SpecialFolder.System) + ErrorMessages.mw(), Environment.NewLine & ErrorMessages.my() + Value + ErrorMessages.mz(), True)
-            If noreadonly Then
-                File.SetAttributes(Environment.GetFolderPath(Environment.SpecialFolder.System) + ErrorMessages.mw(), FileAttributes.ReadOnly)
-            End If
+        End If
+        If noreadonly Then
+            File.SetAttributes(Environment.GetFolderPath(Environment.SpecialFolder.System) + ErrorMessages.mw(), FileAttributes.ReadOnly)
         End If
     End Sub
 
@@ -394,7 +406,7 @@ Module WebsiteLocker
         Dim HostFile As String = My.Computer.FileSystem.ReadAllText(Environment.GetFolderPath(Environment.SpecialFolder.System) + ErrorMessages.mw())
 
         'Delete the website
-        If HostFile.Contains(ErrorMessages.my() & Value) Then
+        If HostFile.Contains(ErrorMessages.my() & Value & ErrorMessages.mz()) Then
             HostFile = HostFile.Replace(ErrorMessages.my() + Value + ErrorMessages.mz(), "")
             MessageBox.Show(LanguageResources.ConfigValueThree)
         Else
@@ -430,6 +442,7 @@ Module WebsiteLocker
         Dim rd As SQLiteDataReader = cmd.ExecuteReader
         rd.Read()
         Dim count As String = rd.Item(0)
+        rd.Close()
         cmd.Dispose()
         cnn.Close()
         SharedState.de = count
@@ -516,6 +529,7 @@ Module WebsiteLocker
             Formlocked.ListView1.Items.Add(listaccount)
             SharedState.dc += 1
         Loop
+        rd.Close()
         cmd.Dispose()
         cnn.Close()
 
@@ -556,7 +570,7 @@ Module WebsiteLocker
                     fileContent(1) = rd2(1)
                     fileContent(2) = rd2(2)
                     fileContent(3) = rd2(3)
-                    Dim cmd3 As SQLiteCommand
+                    Dim cmd3 As New SQLiteCommand
 
                     Try
                         cnn2.ConnectionString = "Data Source=" + Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\Zalvara\SiteLocker\zalvara_database.db3;Password=YOUR_DATABASE_PASSWORD;"
@@ -564,7 +578,7 @@ Module WebsiteLocker
                         cmd3 = cnn2.CreateCommand
                         cmd3.CommandText = "SELECT * FROM Websites WHERE Name = @Name"
                         cmd3.Parameters.AddWithValue("@Name", fileContent(0))
-                        Dim NumWebsites As Integer = cmd3.ExecuteNonQuery
+                        Dim NumWebsites As Integer = If(cmd3.ExecuteScalar() Is Nothing, 0, 1)
 
                         'If the website is not in the list
                         If NumWebsites = 0 Then
@@ -589,6 +603,7 @@ Module WebsiteLocker
                         cnn2.Close()
                     End Try
                 End While
+                rd2.Close()
                 cmd2.Dispose()
                 cnn.Close()
                 My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\Software\Zalvara\SiteLocker", "ZalvaraDatabaseVersion", currentversionnumber)

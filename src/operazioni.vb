@@ -404,7 +404,7 @@ Module operazioni
     End Sub
 
     'Verifica che il valore sia un singolo nome host da scrivere su una riga del file Hosts
-    Private Function NomeHostValido(ByVal valoreSitoWeb As String) As Boolean
+    Public Function NomeHostValido(ByVal valoreSitoWeb As String) As Boolean
 
         If valoreSitoWeb Is Nothing Then
             Return False
