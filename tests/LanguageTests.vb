@@ -38,7 +38,7 @@ Imports SiteLocker
         Assert.AreEqual("Italiano", languages.varLinguaVisualizzata)
     End Sub
 
-    <Test> Public Sub LanguageCodeOutsideTheFixedList_IsFoundAmongTheLanguageFiles_EvenAsTheFirstFile()
+    <Test> Public Sub LanguageCodeOutsideTheFixedList_IsFoundAmongTheLanguageFiles_EvenAsTheFirstFile_ElseEnglish()
         Dim folder As String = Path.Combine(TestContext.CurrentContext.TestDirectory, "lang")
         Dim aside As String = Path.Combine(TestContext.CurrentContext.TestDirectory, "lang-aside")
         Dim doc As New XmlDocument
@@ -57,6 +57,15 @@ Imports SiteLocker
             End Using
             Assert.AreEqual("Blokkeren", MyProject.Forms.SiteLocker.btnBlocca.Text)
             Assert.AreEqual("Nederlands", languages.varLinguaVisualizzata)
+
+            File.Copy(Path.Combine(aside, "eng.xml"), Path.Combine(folder, "eng.xml"))
+            Registry.SetValue(Key, "Language", "xyz")
+            Using boxes As New MessageBoxes
+                languages.seleziona_lingua()
+                CollectionAssert.AreEqual({"Cannot load the language. English language will set as default"}, boxes.Texts)
+            End Using
+            Assert.AreEqual(StartTests.English("button_lock"), MyProject.Forms.SiteLocker.btnBlocca.Text)
+            Assert.AreEqual("English", languages.varLinguaVisualizzata)
         Finally
             Directory.Delete(folder, True)
             Directory.Move(aside, folder)

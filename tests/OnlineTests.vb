@@ -95,15 +95,22 @@ Imports SiteLocker
         StringAssert.Contains(Setup.HostsLine("merged-unlock.example"), hosts)
     End Sub
 
-    <Test> Public Sub LockButton_TogglesTheSelectedRowsStatusAndRemovesItsHostsLine()
+    <Test> Public Sub LockButton_TogglesTheSelectedRowsStatusAndRemovesItsHostsLine_SelectedAgainItLocksItBack()
         Setup.Execute(ZalvaraConnection, "INSERT INTO Websites (Name, Status, Reason, Date) VALUES (@p0, 'lock', 'Scam', '12/03/2026')", "toggle.example")
         File.AppendAllText(Setup.HostsFile, vbLf & Setup.HostsLine("toggle.example"))
+        Dim unlocked As String = Nothing
+        Dim button As String = Nothing
         Dim toggle As New WhenShown(MyProject.Forms.Database_Zalvara,
                                     Sub(f)
                                         Dim window As Database_Zalvara = CType(f, Database_Zalvara)
                                         Dim row As ListViewItem = window.lstDatabaseZalvara.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "toggle.example")
                                         window.lstDatabaseZalvara.FocusedItem = row
                                         row.Selected = True
+                                        window.btnSblocca.PerformClick()
+                                        unlocked = ZalvaraStatus("toggle.example") & " " & File.ReadAllText(Setup.HostsFile).Contains(Setup.HostsLine("toggle.example"))
+                                        row.Selected = False
+                                        row.Selected = True
+                                        button = window.btnSblocca.Enabled & " " & window.btnSblocca.Text
                                         window.btnSblocca.PerformClick()
                                         window.Close()
                                     End Sub)
@@ -112,8 +119,10 @@ Imports SiteLocker
             CollectionAssert.Contains(boxes.Texts, StartTests.English("dialog_unlock"))
         End Using
 
-        Assert.AreEqual("unlock", ZalvaraStatus("toggle.example"))
-        StringAssert.DoesNotContain(Setup.HostsLine("toggle.example"), File.ReadAllText(Setup.HostsFile))
+        Assert.AreEqual("unlock False", unlocked)
+        Assert.AreEqual("True " & StartTests.English("button_lock"), button)
+        Assert.AreEqual("lock", ZalvaraStatus("toggle.example"))
+        StringAssert.Contains(Setup.HostsLine("toggle.example"), File.ReadAllText(Setup.HostsFile))
     End Sub
 
     <Test> Public Sub Report_FromTheRowMenu_PostsComputerHostIpSiteReasonDateAndNote()
@@ -159,12 +168,21 @@ Imports SiteLocker
         StringAssert.Contains("Note: fake shop", LastReport())
     End Sub
 
-    <Test> Public Sub About_ShowsVersionCreditsAndChangelog_TheLinkComparesTheVendorsVersion()
+    <Test> Public Sub About_ShowsVersionCreditsAndChangelog_TheLinkComparesTheVendorsVersion_AFailedCheckFindsNoUpdate()
         Dim click As MethodInfo = GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance)
         Dim shown As New List(Of String)
         Dim look As Action(Of Form) = Sub(f)
                                           Dim info As Info = CType(f, Info)
                                           shown.AddRange({info.lblSoftware.Text, info.lblTranslationName.Text, info.txtChangelog.Text})
+                                          ' Without its releases folder the stand-in answers 500: a failed check.
+                                          Directory.Delete(Path.Combine(ServerFolder, "releases"))
+                                          Try
+                                              click.Invoke(info.lbl_downloaddisponibile, {New LinkLabelLinkClickedEventArgs(info.lbl_downloaddisponibile.Links(0))})
+                                          Catch ex As TargetInvocationException
+                                              shown.Add(ex.InnerException.Message)
+                                          End Try
+                                          shown.Add(info.lbl_downloaddisponibile.Text)
+                                          Directory.CreateDirectory(Path.Combine(ServerFolder, "releases"))
                                           click.Invoke(info.lbl_downloaddisponibile, {New LinkLabelLinkClickedEventArgs(info.lbl_downloaddisponibile.Links(0))})
                                           shown.Add(info.lbl_downloaddisponibile.Text)
                                           File.WriteAllText(Path.Combine(ServerFolder, "releases", "1.zip"), "")
@@ -178,7 +196,7 @@ Imports SiteLocker
             languages.seleziona_lingua()
             Dim english As New WhenShown(MyProject.Forms.Info, look)
             Main.menu_info.PerformClick()
-            CollectionAssert.AreEqual({"SiteLocker 0.20", "English", Global.SiteLocker.My.Resources.changelog_en, StartTests.English("dialog_nonewversion"), StartTests.English("dialog_newversion")}, shown)
+            CollectionAssert.AreEqual({"SiteLocker 0.20", "English", Global.SiteLocker.My.Resources.changelog_en, StartTests.English("dialog_nonewversion"), StartTests.English("dialog_nonewversion"), StartTests.English("dialog_newversion")}, shown)
 
             Registry.SetValue(Key, "Language", "ita")
             MyProject.Forms.Info = Nothing
