@@ -71,8 +71,8 @@ Public Class Database_Zalvara
                     MessageBox.Show(ex.Message)
                 End Try
 
-                ' Runs even when the update failed, because the inner Catch only shows the
-                ' message.
+                ' Runs even when the update failed, because the inner Catch shows the message and
+                ' goes on.
                 operazioni.Carica_Database()
 
             End If
