@@ -545,79 +545,83 @@ Module WebsiteLocker
             My.Computer.FileSystem.DeleteFile(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\SiteLocker\update.db3", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently, FileIO.UICancelOption.DoNothing)
         End If
 
-        If My.Computer.Network.Ping("www.zalvara.it", 1000) Then
+        Try
+            If My.Computer.Network.Ping("www.zalvara.it", 1000) Then
 
-            Dim currentversionnumber As Integer = 0
-            Dim fbw As HttpWebRequest = WebRequest.Create("http://www.zalvara.it/database/sitelocker/signature/versione.txt")
-            Dim fbResponse As HttpWebResponse = fbw.GetResponse()
-            Using sReader As StreamReader = New StreamReader(fbResponse.GetResponseStream())
-                currentversionnumber = sReader.ReadToEnd
-            End Using
+                Dim currentversionnumber As Integer = 0
+                Dim fbw As HttpWebRequest = WebRequest.Create("http://www.zalvara.it/database/sitelocker/signature/versione.txt")
+                Dim fbResponse As HttpWebResponse = fbw.GetResponse()
+                Using sReader As StreamReader = New StreamReader(fbResponse.GetResponseStream())
+                    currentversionnumber = sReader.ReadToEnd
+                End Using
 
-            If currentversionnumber > My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Zalvara\SiteLocker", "ZalvaraDatabaseVersion", "0") Then
-                My.Computer.Network.DownloadFile("http://www.zalvara.it/database/sitelocker/signature/" & currentversionnumber & ".s3db", Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\SiteLocker\update.db3", "", "", False, 1000, True, FileIO.UICancelOption.DoNothing)
-                Dim cnn As New SQLiteConnection
-                Dim cnn2 As New SQLiteConnection
-                cnn.ConnectionString = "Data Source=" + Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\Zalvara\SiteLocker\update.db3;"
-                cnn.Open()
-                Dim cmd2 As SQLiteCommand = cnn.CreateCommand
-                cmd2.CommandText = "SELECT * FROM Websites"
-                Dim rd2 As SQLiteDataReader = cmd2.ExecuteReader
+                If currentversionnumber > My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Zalvara\SiteLocker", "ZalvaraDatabaseVersion", "0") Then
+                    My.Computer.Network.DownloadFile("http://www.zalvara.it/database/sitelocker/signature/" & currentversionnumber & ".s3db", Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\SiteLocker\update.db3", "", "", False, 1000, True, FileIO.UICancelOption.DoNothing)
+                    Dim cnn As New SQLiteConnection
+                    Dim cnn2 As New SQLiteConnection
+                    cnn.ConnectionString = "Data Source=" + Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\Zalvara\SiteLocker\update.db3;"
+                    cnn.Open()
+                    Dim cmd2 As SQLiteCommand = cnn.CreateCommand
+                    cmd2.CommandText = "SELECT * FROM Websites"
+                    Dim rd2 As SQLiteDataReader = cmd2.ExecuteReader
 
-                While rd2.Read()
-                    Dim fileContent(3) As String
-                    fileContent(0) = rd2(0)
-                    fileContent(1) = rd2(1)
-                    fileContent(2) = rd2(2)
-                    fileContent(3) = rd2(3)
-                    Dim cmd3 As New SQLiteCommand
+                    While rd2.Read()
+                        Dim fileContent(3) As String
+                        fileContent(0) = rd2(0)
+                        fileContent(1) = rd2(1)
+                        fileContent(2) = rd2(2)
+                        fileContent(3) = rd2(3)
+                        Dim cmd3 As New SQLiteCommand
 
-                    Try
-                        cnn2.ConnectionString = "Data Source=" + Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\Zalvara\SiteLocker\zalvara_database.db3;Password=YOUR_DATABASE_PASSWORD;"
-                        cnn2.Open()
-                        cmd3 = cnn2.CreateCommand
-                        cmd3.CommandText = "SELECT * FROM Websites WHERE Name = @Name"
-                        cmd3.Parameters.AddWithValue("@Name", fileContent(0))
-                        Dim NumWebsites As Integer = If(cmd3.ExecuteScalar() Is Nothing, 0, 1)
+                        Try
+                            cnn2.ConnectionString = "Data Source=" + Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\Zalvara\SiteLocker\zalvara_database.db3;Password=YOUR_DATABASE_PASSWORD;"
+                            cnn2.Open()
+                            cmd3 = cnn2.CreateCommand
+                            cmd3.CommandText = "SELECT * FROM Websites WHERE Name = @Name"
+                            cmd3.Parameters.AddWithValue("@Name", fileContent(0))
+                            Dim NumWebsites As Integer = If(cmd3.ExecuteScalar() Is Nothing, 0, 1)
 
-                        'If the website is not in the list
-                        If NumWebsites = 0 Then
-                            Dim cmd4 As SQLiteCommand = cnn2.CreateCommand
-                            cmd4.CommandText = "INSERT INTO Websites (Name, Status, Reason, Date) VALUES (@Name, @Status, @Reason, @Date)"
-                            cmd4.Parameters.AddWithValue("@Name", fileContent(0))
-                            cmd4.Parameters.AddWithValue("@Status", fileContent(1))
-                            cmd4.Parameters.AddWithValue("@Reason", fileContent(2))
-                            cmd4.Parameters.AddWithValue("@Date", fileContent(3))
-                            cmd4.ExecuteNonQuery()
-                            cmd4.Dispose()
-                            AddHostsEntry(fileContent(0))
-                        End If
-                        cmd3.Dispose()
-                        cnn2.Close()
-                    Catch ex As Exception
-                        If (ex.Message.ToString.Contains("column Name is not unique")) Then
-                        Else
-                            MessageBox.Show(ex.Message)
-                        End If
-                        cmd3.Dispose()
-                        cnn2.Close()
-                    End Try
-                End While
-                rd2.Close()
-                cmd2.Dispose()
-                cnn.Close()
-                My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\Software\Zalvara\SiteLocker", "ZalvaraDatabaseVersion", currentversionnumber)
-                ReadWebsiteCount(2)
-                Formlocked.ToolStripStatusLabel8.Text = LanguageResources.DatabaseVersionStatusText & " " & My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Zalvara\SiteLocker", "ZalvaraDatabaseVersion", "0")
-                Formlocked.ToolStripStatusLabel2.Text = LanguageResources.SitesStatusText & " " & SharedState.de
-                Formprincipale.ToolStripStatusLabel2.Text = LanguageResources.DatabaseStatusText & " " & SharedState.de
+                            'If the website is not in the list
+                            If NumWebsites = 0 Then
+                                Dim cmd4 As SQLiteCommand = cnn2.CreateCommand
+                                cmd4.CommandText = "INSERT INTO Websites (Name, Status, Reason, Date) VALUES (@Name, @Status, @Reason, @Date)"
+                                cmd4.Parameters.AddWithValue("@Name", fileContent(0))
+                                cmd4.Parameters.AddWithValue("@Status", fileContent(1))
+                                cmd4.Parameters.AddWithValue("@Reason", fileContent(2))
+                                cmd4.Parameters.AddWithValue("@Date", fileContent(3))
+                                cmd4.ExecuteNonQuery()
+                                cmd4.Dispose()
+                                AddHostsEntry(fileContent(0))
+                            End If
+                            cmd3.Dispose()
+                            cnn2.Close()
+                        Catch ex As Exception
+                            If (ex.Message.ToString.Contains("column Name is not unique")) Then
+                            Else
+                                MessageBox.Show(ex.Message)
+                            End If
+                            cmd3.Dispose()
+                            cnn2.Close()
+                        End Try
+                    End While
+                    rd2.Close()
+                    cmd2.Dispose()
+                    cnn.Close()
+                    My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\Software\Zalvara\SiteLocker", "ZalvaraDatabaseVersion", currentversionnumber)
+                    ReadWebsiteCount(2)
+                    Formlocked.ToolStripStatusLabel8.Text = LanguageResources.DatabaseVersionStatusText & " " & My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Zalvara\SiteLocker", "ZalvaraDatabaseVersion", "0")
+                    Formlocked.ToolStripStatusLabel2.Text = LanguageResources.SitesStatusText & " " & SharedState.de
+                    Formprincipale.ToolStripStatusLabel2.Text = LanguageResources.DatabaseStatusText & " " & SharedState.de
+                Else
+                    MessageBox.Show(LanguageResources.TitleText)
+                End If
+
             Else
-                MessageBox.Show(LanguageResources.TitleText)
+                MessageBox.Show(LanguageResources.ConfigValueOne)
             End If
-
-        Else
+        Catch ex As Exception
             MessageBox.Show(LanguageResources.ConfigValueOne)
-        End If
+        End Try
     End Sub
 
 #End Region

@@ -601,91 +601,95 @@ Module operazioni
             My.Computer.FileSystem.DeleteFile(System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\SiteLocker\update.db3", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently, Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
         End If
 
-        If My.Computer.Network.Ping("www.zalvara.example", 1000) Then
-            Dim edv As Integer = 0
-            Dim myWebRequest As Net.HttpWebRequest = DirectCast(Net.WebRequest.Create("http://www.zalvara.example/database/sitelocker/signature/versione.txt"), System.Net.HttpWebRequest)
-            Dim myWebResponse As Net.HttpWebResponse = DirectCast(myWebRequest.GetResponse, System.Net.HttpWebResponse)
-            Using sReader As New System.IO.StreamReader(myWebResponse.GetResponseStream)
-                edv = sReader.ReadToEnd()
-            End Using
+        Try
+            If My.Computer.Network.Ping("www.zalvara.example", 1000) Then
+                Dim edv As Integer = 0
+                Dim myWebRequest As Net.HttpWebRequest = DirectCast(Net.WebRequest.Create("http://www.zalvara.example/database/sitelocker/signature/versione.txt"), System.Net.HttpWebRequest)
+                Dim myWebResponse As Net.HttpWebResponse = DirectCast(myWebRequest.GetResponse, System.Net.HttpWebResponse)
+                Using sReader As New System.IO.StreamReader(myWebResponse.GetResponseStream)
+                    edv = sReader.ReadToEnd()
+                End Using
 
-            If edv > My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Zalvara\SiteLocker", "ZalvaraDatabaseVersion", "0") Then
+                If edv > My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Zalvara\SiteLocker", "ZalvaraDatabaseVersion", "0") Then
 
-                My.Computer.Network.DownloadFile("http://www.zalvara.example/database/sitelocker/signature/" & edv & ".s3db", System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\SiteLocker\update.db3", "", "", False, 1000, True, Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
+                    My.Computer.Network.DownloadFile("http://www.zalvara.example/database/sitelocker/signature/" & edv & ".s3db", System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\SiteLocker\update.db3", "", "", False, 1000, True, Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
 
-                Dim SQLiteConnectionUpdate As SQLiteConnection = New SQLiteConnection()
-                Dim SQLiteConnectionW As SQLiteConnection = New SQLiteConnection()
-                Dim SQLiteCommand As SQLiteCommand
-                Dim SQLiteCommandX As New SQLiteCommand
-                SQLiteConnectionUpdate.ConnectionString = "Data Source=" & System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\SiteLocker\update.db3;"
-                SQLiteConnectionUpdate.Open()
-                SQLiteCommand = SQLiteConnectionUpdate.CreateCommand
-                SQLiteCommand.CommandText = "SELECT * FROM Websites"
-                Dim SQLiteDataReader As SQLiteDataReader = SQLiteCommand.ExecuteReader
+                    Dim SQLiteConnectionUpdate As SQLiteConnection = New SQLiteConnection()
+                    Dim SQLiteConnectionW As SQLiteConnection = New SQLiteConnection()
+                    Dim SQLiteCommand As SQLiteCommand
+                    Dim SQLiteCommandX As New SQLiteCommand
+                    SQLiteConnectionUpdate.ConnectionString = "Data Source=" & System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\SiteLocker\update.db3;"
+                    SQLiteConnectionUpdate.Open()
+                    SQLiteCommand = SQLiteConnectionUpdate.CreateCommand
+                    SQLiteCommand.CommandText = "SELECT * FROM Websites"
+                    Dim SQLiteDataReader As SQLiteDataReader = SQLiteCommand.ExecuteReader
 
-                Do While SQLiteDataReader.Read()
-                    Dim product2(3) As String
-                    product2(0) = SQLiteDataReader.Item(0)
-                    product2(1) = SQLiteDataReader.Item(1)
-                    product2(2) = SQLiteDataReader.Item(2)
-                    product2(3) = SQLiteDataReader.Item(3)
-                    Try
-                        SQLiteConnectionW.ConnectionString = "Data Source=" & System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\SiteLocker\zalvara_database.db3;Password=YOUR_DATABASE_PASSWORD;"
-                        SQLiteConnectionW.Open()
-                        SQLiteCommandX = SQLiteConnectionW.CreateCommand
-                        SQLiteCommandX.CommandText = "SELECT * FROM Websites WHERE Name =@Name"
-                        SQLiteCommandX.Parameters.AddWithValue("@Name", product2(0))
-                        Dim Risultato As Integer = If(SQLiteCommandX.ExecuteScalar() Is Nothing, 0, 1)
-                        If Risultato = 0 Then
+                    Do While SQLiteDataReader.Read()
+                        Dim product2(3) As String
+                        product2(0) = SQLiteDataReader.Item(0)
+                        product2(1) = SQLiteDataReader.Item(1)
+                        product2(2) = SQLiteDataReader.Item(2)
+                        product2(3) = SQLiteDataReader.Item(3)
+                        Try
+                            SQLiteConnectionW.ConnectionString = "Data Source=" & System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\SiteLocker\zalvara_database.db3;Password=YOUR_DATABASE_PASSWORD;"
+                            SQLiteConnectionW.Open()
+                            SQLiteCommandX = SQLiteConnectionW.CreateCommand
+                            SQLiteCommandX.CommandText = "SELECT * FROM Websites WHERE Name =@Name"
+                            SQLiteCommandX.Parameters.AddWithValue("@Name", product2(0))
+                            Dim Risultato As Integer = If(SQLiteCommandX.ExecuteScalar() Is Nothing, 0, 1)
+                            If Risultato = 0 Then
 
-                            Dim SQLiteCommandY As SQLiteCommand = SQLiteConnectionW.CreateCommand
-                            SQLiteCommandY.CommandText = "INSERT INTO Websites (Name, Status, Reason, Date) VALUES (@Name, @Status, @Reason, @Date)"
-                            SQLiteCommandY.Parameters.AddWithValue("@Name", product2(0))
-                            SQLiteCommandY.Parameters.AddWithValue("@Status", product2(1))
-                            SQLiteCommandY.Parameters.AddWithValue("@Reason", product2(2))
-                            SQLiteCommandY.Parameters.AddWithValue("@Date", product2(3))
-                            SQLiteCommandY.ExecuteNonQuery()
-                            SQLiteCommandY.Dispose()
+                                Dim SQLiteCommandY As SQLiteCommand = SQLiteConnectionW.CreateCommand
+                                SQLiteCommandY.CommandText = "INSERT INTO Websites (Name, Status, Reason, Date) VALUES (@Name, @Status, @Reason, @Date)"
+                                SQLiteCommandY.Parameters.AddWithValue("@Name", product2(0))
+                                SQLiteCommandY.Parameters.AddWithValue("@Status", product2(1))
+                                SQLiteCommandY.Parameters.AddWithValue("@Reason", product2(2))
+                                SQLiteCommandY.Parameters.AddWithValue("@Date", product2(3))
+                                SQLiteCommandY.ExecuteNonQuery()
+                                SQLiteCommandY.Dispose()
 
-                            'Modifica il file Hosts
-                            ModificaHosts(product2(0))
+                                'Modifica il file Hosts
+                                ModificaHosts(product2(0))
 
-                        End If
-                        SQLiteCommandX.Dispose()
-                        SQLiteConnectionW.Close()
-                    Catch ex As Exception
-                        If ex.Message.ToString.Contains("UNIQUE constraint failed: Websites.Name") = True Then
+                            End If
+                            SQLiteCommandX.Dispose()
+                            SQLiteConnectionW.Close()
+                        Catch ex As Exception
+                            If ex.Message.ToString.Contains("UNIQUE constraint failed: Websites.Name") = True Then
 
-                        Else
-                            MessageBox.Show(ex.Message)
-                        End If
-                        SQLiteCommandX.Dispose()
-                        SQLiteConnectionW.Close()
-                    End Try
-                Loop
+                            Else
+                                MessageBox.Show(ex.Message)
+                            End If
+                            SQLiteCommandX.Dispose()
+                            SQLiteConnectionW.Close()
+                        End Try
+                    Loop
 
-                SQLiteDataReader.Close()
-                SQLiteCommand.Dispose()
-                SQLiteConnectionUpdate.Close()
+                    SQLiteDataReader.Close()
+                    SQLiteCommand.Dispose()
+                    SQLiteConnectionUpdate.Close()
 
-                My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\Software\Zalvara\SiteLocker", "ZalvaraDatabaseVersion", edv)
+                    My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\Software\Zalvara\SiteLocker", "ZalvaraDatabaseVersion", edv)
 
-                Dim QualeDB As Integer = 2
-                ContaOggettiDatabase(QualeDB)
+                    Dim QualeDB As Integer = 2
+                    ContaOggettiDatabase(QualeDB)
 
-                Database_Zalvara.lblDatabaseVersion.Text = varStatusDatabaseVersion & " " & My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Zalvara\SiteLocker", "ZalvaraDatabaseVersion", "0")
+                    Database_Zalvara.lblDatabaseVersion.Text = varStatusDatabaseVersion & " " & My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Zalvara\SiteLocker", "ZalvaraDatabaseVersion", "0")
 
-                Database_Zalvara.lblSitiBloccati.Text = varStatusFilter & " " & numeroOggetti
+                    Database_Zalvara.lblSitiBloccati.Text = varStatusFilter & " " & numeroOggetti
 
-                SiteLocker.lblDatabase.Text = varStatusDatabase & " " & numeroOggetti
+                    SiteLocker.lblDatabase.Text = varStatusDatabase & " " & numeroOggetti
+
+                Else
+                    MessageBox.Show(varNoUpdates)
+                End If
 
             Else
-                MessageBox.Show(varNoUpdates)
+                MessageBox.Show(varNoConnection)
             End If
-
-        Else
+        Catch ex As Exception
             MessageBox.Show(varNoConnection)
-        End If
+        End Try
 
     End Sub
 

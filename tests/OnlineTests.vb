@@ -55,7 +55,7 @@ Imports SiteLocker
         Return File.ReadAllText(Directory.GetFiles(Path.Combine(ServerFolder, "reports")).OrderBy(Function(f) CInt(Path.GetFileNameWithoutExtension(f))).Last())
     End Function
 
-    <Test> Public Sub Update_MergesANewerSignature_ThenFindsNothingNewer()
+    <Test> Public Sub Update_MergesANewerSignature_ThenFindsNothingNewer_ThenCannotReachTheServer()
         Setup.Execute("Data Source=" & Path.Combine(ServerFolder, "signature", "7.s3db"),
                       "CREATE TABLE Websites(Name TEXT UNIQUE, Status TEXT, Reason TEXT, Date TEXT);" &
                       "INSERT INTO Websites VALUES (@p0, 'lock', 'Malware', '12/01/2026'), (@p1, 'unlock', 'Spam', '12/02/2026')",
@@ -71,6 +71,14 @@ Imports SiteLocker
                                         shown.Add(window.lblDatabaseVersion.Text)
                                         shown.Add(window.lblSitiBloccati.Text)
                                         window.btnAggiorna.PerformClick()
+                                        ' Without its signature folder the stand-in answers 500.
+                                        Directory.Delete(Path.Combine(ServerFolder, "signature"), True)
+                                        Try
+                                            window.btnAggiorna.PerformClick()
+                                        Catch ex As Exception
+                                            shown.Add(ex.Message)
+                                        End Try
+                                        Directory.CreateDirectory(Path.Combine(ServerFolder, "signature"))
                                         window.Close()
                                     End Sub)
         Dim count As Integer
@@ -82,6 +90,7 @@ Imports SiteLocker
                 count = CInt(command.ExecuteScalar())
             End Using
             CollectionAssert.Contains(boxes.Texts, StartTests.English("dialog_noupdates"))
+            CollectionAssert.Contains(boxes.Texts, StartTests.English("dialog_noconnect"))
         End Using
 
         Assert.AreEqual("True", shown(0))
