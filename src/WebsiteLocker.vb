@@ -632,35 +632,39 @@ Module WebsiteLocker
         'Declare variables
         Dim InternalUsername As String = My.Computer.Name.ToString
         Dim InternalName As String = System.Net.Dns.GetHostName()
-        Dim webAddress As String = IpAddress()
-        Dim subsplitted() As String = webAddress.Split("<"c)
-        subsplitted(3) = subsplitted(3).Remove(0, 14)
-        subsplitted(5) = subsplitted(5).Remove(0, 11)
+        Try
+            Dim webAddress As String = IpAddress()
+            Dim subsplitted() As String = webAddress.Split("<"c)
+            subsplitted(3) = subsplitted(3).Remove(0, 14)
+            subsplitted(5) = subsplitted(5).Remove(0, 11)
 
-        'Add the computer information
-        Dim computerinfo As String
-        computerinfo = ErrorMessages.nj() + InternalUsername + ErrorMessages.nk() + InternalName + ErrorMessages.nl() + subsplitted(5)
-        Dim lockinfo As String
-        lockinfo = ErrorMessages.nm() + lock_type + ErrorMessages.nn() + status + ErrorMessages.no() + lock_reason + ErrorMessages.np() + lock_date
-        Dim totaltext As String
-        totaltext = computerinfo + ErrorMessages.nq() + lockinfo
-        ' Try to send the message.
-        Dim client As New System.Net.WebClient()
-        Using client
-            Dim LoginMail As New System.Collections.Specialized.NameValueCollection()
+            'Add the computer information
+            Dim computerinfo As String
+            computerinfo = ErrorMessages.nj() + InternalUsername + ErrorMessages.nk() + InternalName + ErrorMessages.nl() + subsplitted(5)
+            Dim lockinfo As String
+            lockinfo = ErrorMessages.nm() + lock_type + ErrorMessages.nn() + status + ErrorMessages.no() + lock_reason + ErrorMessages.np() + lock_date
+            Dim totaltext As String
+            totaltext = computerinfo + ErrorMessages.nq() + lockinfo
+            ' Try to send the message.
+            Dim client As New System.Net.WebClient()
+            Using client
+                Dim LoginMail As New System.Collections.Specialized.NameValueCollection()
 
-            LoginMail.Add(ErrorMessages.nr(), ErrorMessages.ns())
-            LoginMail.Add(ErrorMessages.nt(), ErrorMessages.nu())
-            LoginMail.Add(ErrorMessages.nv(), totaltext)
+                LoginMail.Add(ErrorMessages.nr(), ErrorMessages.ns())
+                LoginMail.Add(ErrorMessages.nt(), ErrorMessages.nu())
+                LoginMail.Add(ErrorMessages.nv(), totaltext)
 
-            ' Build the email
-            Dim result As Byte() = client.UploadValues(ErrorMessages.nw(), ErrorMessages.nx(), LoginMail)
-            Dim response As String = (New System.Text.UTF8Encoding).GetString(result)
-        End Using
+                ' Build the email
+                Dim result As Byte() = client.UploadValues(ErrorMessages.nw(), ErrorMessages.nx(), LoginMail)
+                Dim response As String = (New System.Text.UTF8Encoding).GetString(result)
+            End Using
 
-        'Messagebox per il risultato, si può togliere
-        Dim answer As DialogResult
-        answer = MessageBox.Show(LanguageResources.ConfigValueSeven + vbCrLf + LanguageResources.ConfigValueNine + ": " + lock_type + vbCrLf + LanguageResources.ConfigValueTen + ": " + status, LanguageResources.ConfigValueEight)
+            'Messagebox per il risultato, si può togliere
+            Dim answer As DialogResult
+            answer = MessageBox.Show(LanguageResources.ConfigValueSeven + vbCrLf + LanguageResources.ConfigValueNine + ": " + lock_type + vbCrLf + LanguageResources.ConfigValueTen + ": " + status, LanguageResources.ConfigValueEight)
+        Catch ex As Exception
+            MessageBox.Show(LanguageResources.ConfigValueOne)
+        End Try
     End Sub
 
     ' Get the external ip address

@@ -699,30 +699,34 @@ Module operazioni
         Dim parte1, parte2, contenuto As String
         Dim computername As String = My.Computer.Name.ToString
         Dim host As String = System.Net.Dns.GetHostName()
-        Dim ip As String = GetMyIP()
+        Try
+            Dim ip As String = GetMyIP()
 
-        Dim LinguaArray() As String = ip.Split(New Char() {"<"c})
-        LinguaArray(3) = LinguaArray(3).Remove(0, 14)
-        LinguaArray(5) = LinguaArray(5).Remove(0, 11)
-        parte1 = "Nome Computer :" & computername & vbNewLine & _
-        "Host Name: " & host & vbNewLine & _
-        "Indirizzo IP: " & LinguaArray(5)
-        parte2 = "Sito Web: " & sitoweb & vbNewLine & _
-        "Motivo: " & motivo & vbNewLine & _
-        "Data :" & data & vbNewLine & _
-        "Note: " & note
-        contenuto = parte1 & vbNewLine & vbNewLine &
-        parte2
+            Dim LinguaArray() As String = ip.Split(New Char() {"<"c})
+            LinguaArray(3) = LinguaArray(3).Remove(0, 14)
+            LinguaArray(5) = LinguaArray(5).Remove(0, 11)
+            parte1 = "Nome Computer :" & computername & vbNewLine & _
+            "Host Name: " & host & vbNewLine & _
+            "Indirizzo IP: " & LinguaArray(5)
+            parte2 = "Sito Web: " & sitoweb & vbNewLine & _
+            "Motivo: " & motivo & vbNewLine & _
+            "Data :" & data & vbNewLine & _
+            "Note: " & note
+            contenuto = parte1 & vbNewLine & vbNewLine &
+            parte2
 
-        Using web As New System.Net.WebClient
-            Dim values As New System.Collections.Specialized.NameValueCollection
-            values.Add("email", "SiteLocker@zalvara.example")
-            values.Add("subject", "SITE LOCKER: Sito Segnalato")
-            values.Add("message", contenuto)
-            Dim result() As Byte = web.UploadValues("http://www.zalvara.example/gestione/submit.php", "POST", values)
-            Dim responseAsString As String = (New System.Text.UTF8Encoding).GetString(result)
-        End Using
-        MessageBox.Show(varSubmitDone & vbCrLf & varNomeSitoWeb & ": " & sitoweb & vbCrLf & varMotivoSitoWeb & ": " & motivo, varSubmitThanks)
+            Using web As New System.Net.WebClient
+                Dim values As New System.Collections.Specialized.NameValueCollection
+                values.Add("email", "SiteLocker@zalvara.example")
+                values.Add("subject", "SITE LOCKER: Sito Segnalato")
+                values.Add("message", contenuto)
+                Dim result() As Byte = web.UploadValues("http://www.zalvara.example/gestione/submit.php", "POST", values)
+                Dim responseAsString As String = (New System.Text.UTF8Encoding).GetString(result)
+            End Using
+            MessageBox.Show(varSubmitDone & vbCrLf & varNomeSitoWeb & ": " & sitoweb & vbCrLf & varMotivoSitoWeb & ": " & motivo, varSubmitThanks)
+        Catch ex As Exception
+            MessageBox.Show(varNoConnection)
+        End Try
 
     End Sub
 

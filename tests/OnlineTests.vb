@@ -134,7 +134,7 @@ Imports SiteLocker
         StringAssert.Contains(Setup.HostsLine("toggle.example"), File.ReadAllText(Setup.HostsFile))
     End Sub
 
-    <Test> Public Sub Report_FromTheRowMenu_PostsComputerHostIpSiteReasonDateAndNote()
+    <Test> Public Sub Report_FromTheRowMenu_PostsComputerHostIpSiteReasonDateAndNote_ElseCannotConnect()
         Main.txtWebSite.Text = "reported.example"
         Main.btnBlocca.PerformClick()
         Dim row As ListViewItem = Main.lstElencoSiti.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "reported.example")
@@ -151,6 +151,17 @@ Imports SiteLocker
                                     "Sito Web: reported.example", "Motivo: ", "Data :" & CStr(Date.Today), "Note: "}
             StringAssert.Contains(part, report)
         Next
+
+        ' Without its reports folder the stand-in answers 500.
+        Directory.Delete(Path.Combine(ServerFolder, "reports"), True)
+        Try
+            Using boxes As New MessageBoxes
+                Main.CtxReport.PerformClick()
+                CollectionAssert.AreEqual({StartTests.English("dialog_noconnect")}, boxes.Texts)
+            End Using
+        Finally
+            Directory.CreateDirectory(Path.Combine(ServerFolder, "reports"))
+        End Try
     End Sub
 
     <Test> Public Sub ReportButton_NeedsASiteAndAReason()
