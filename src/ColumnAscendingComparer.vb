@@ -7,15 +7,15 @@ Class ColumnAscendingComparer
         Me.column = column
     End Sub
 
-    Function Compare(ByVal e As Object, ByVal [as] As Object) As Integer Implements IComparer.Compare
+    Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
 
         Dim itemX As ListViewItem
         Dim itemY As ListViewItem
         Dim textX As String
         Dim textY As String
 
-        itemX = CType(e, ListViewItem)
-        itemY = CType([as], ListViewItem)
+        itemX = CType(x, ListViewItem)
+        itemY = CType(y, ListViewItem)
 
         ' A row with no subitem at this index throws.
         textX = itemX.SubItems.Item(column).Text

@@ -14,14 +14,14 @@ Class ColumnDescendingComparer
         Me.column = column
     End Sub
 
-    Function Compare(ByVal e As Object, ByVal [as] As Object) As Integer Implements IComparer.Compare
+    Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
 
         Dim textX As String
         Dim textY As String
 
-        ' Operands are swapped, so e goes into textY and the same comparison yields Z to A order.
-        textY = CType(e, ListViewItem).SubItems.Item(column).Text
-        textX = CType([as], ListViewItem).SubItems.Item(column).Text
+        ' Operands are swapped, so x goes into textY and the same comparison yields Z to A order.
+        textY = CType(x, ListViewItem).SubItems.Item(column).Text
+        textX = CType(y, ListViewItem).SubItems.Item(column).Text
 
         Return (String.Compare(textX, textY))
 
