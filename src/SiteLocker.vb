@@ -8,7 +8,7 @@ Public Class SiteLocker
     Private Sub SiteLocker_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Imposta altezza e titolo
         Me.Height = 210
-        Me.Text = "Zalvara SiteLocker 0.20"
+        Me.Text = "Zalvara SiteLocker " & software_version
 
         ' Verifica l'esistenza del Database
         operazioni.Database_Esistenti()
@@ -20,10 +20,9 @@ Public Class SiteLocker
         operazioni.Carica_Database()
 
         ' Conteggio oggetti
-        Dim intConta As Integer = 2
         ' The count is read back from costanti.numeroOggetti, so the label can only be set after
         ' this call.
-        operazioni.ContaOggettiDatabase(intConta)
+        operazioni.ContaOggettiDatabase(2)
         lblDatabase.Text = languages.varStatusDatabase & " " & costanti.numeroOggetti
 
     End Sub
@@ -99,9 +98,8 @@ Public Class SiteLocker
             ' SelectedIndexChanged also fires when the selection is cleared; then SelectedItems(0)
             ' throws, the outer Try swallows it, and the text box keeps the last site.
             txtWebSite.Text = lstElencoSiti.SelectedItems.Item(0).Text
-            ' The string converts to the MouseButtons.Right value, so the context menu opens only
-            ' when a row is selected with the right button held.
-            If Control.MouseButtons = "2097152" Then
+            ' The context menu opens only when a row is selected with the right button held.
+            If Control.MouseButtons = MouseButtons.Right Then
                 Try
                     If lstElencoSiti.SelectedItems.Count > 0 Then
                         CtxDatabase.Show(Control.MousePosition, ToolStripDropDownDirection.Default)
