@@ -163,9 +163,7 @@ Public Class BloccaPlus
 
 		End If
 
-		Dim motivo As String = CheckMotivo()
-
-		SegnalaZalvara(txtWebsite.Text, motivo, sltDate.Value, txtNote.Text)
+		SegnalaZalvara(txtWebsite.Text, CheckMotivo(), sltDate.Value, txtNote.Text)
 
 	End Sub
 
@@ -227,11 +225,11 @@ Public Class BloccaPlus
             myconnect.Close()
 
             ' Duplicates are detected only by the text of the SQLite error message.
-            If ex.Message.ToString().Contains("UNIQUE constraint failed: Websites.Name") Then
+            If ex.Message.Contains("UNIQUE constraint failed: Websites.Name") Then
 
                 MessageBox.Show(languages.varInList)
 
-            ElseIf ex.Message.ToString().Contains("database is locked") Then
+            ElseIf ex.Message.Contains("database is locked") Then
 
                 MessageBox.Show(languages.varDatabaseOccupato)
 
@@ -311,7 +309,7 @@ Public Class BloccaPlus
             mycommand.Dispose()
             myconnect.Close()
 
-            If ex.Message.ToString().Contains("UNIQUE constraint failed: Websites.Name") Then
+            If ex.Message.Contains("UNIQUE constraint failed: Websites.Name") Then
 
                 MessageBox.Show(languages.varInList)
 

@@ -86,9 +86,7 @@ Public Class Database_Zalvara
     Private Sub Database_Zalvara_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         operazioni.Carica_DatabaseZalvara()
 
-        Dim intNumeroSito As Integer = 2
-
-        operazioni.ContaOggettiDatabase(intNumeroSito)
+        operazioni.ContaOggettiDatabase(2)
         ' Registry.GetValue returns "0" when the key exists but has no such value. It returns
         ' Nothing when the key itself is missing.
         lblDatabaseVersion.Text = languages.varStatusDatabaseVersion & " " & My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Zalvara\SiteLocker", "ZalvaraDatabaseVersion", "0")
@@ -182,16 +180,16 @@ Public Class Database_Zalvara
         ' Next(1, 14) returns 1 to 13 and never 0. The seven odd indices give "2" and the six even
         ' ones give "1".
         Dim numero As Integer = rnd.Next(1, limite)
-        Dim stemp As String = elenco_picture(numero).ToString
+        Dim sceltaBanner As String = elenco_picture(numero)
 
 
-        If stemp = "1" Then
+        If sceltaBanner = "1" Then
             ' Throws if the image file is missing under StartupPath\banner. Nothing here catches
             ' it, so the exception leaves the Load handler.
             Dim picture As Bitmap = New Bitmap(Path.Combine(Application.StartupPath, "banner", "backup-restore-en.jpg"))
             paginabanner = "http://www.vendor.example/backup-restore.php"
             banner_Zalvara.Image = picture
-        ElseIf stemp = "2" Then
+        ElseIf sceltaBanner = "2" Then
             Dim picture1 As Bitmap = New Bitmap(Path.Combine(Application.StartupPath, "banner", "hekapad-en.jpg"))
             paginabanner = "http://www.vendor.example/notepad.php"
             banner_Zalvara.Image = picture1

@@ -27,9 +27,9 @@ Public Class Info
         ' A missing Language value reads as "eng", so any value other than "ita" gives the English
         ' changelog.
         If My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Zalvara\SiteLocker", "Language", "eng") = "ita" Then
-            txtChangelog.Text = My.Resources.changelog_it.ToString
+            txtChangelog.Text = My.Resources.changelog_it
         Else
-            txtChangelog.Text = My.Resources.changelog_en.ToString
+            txtChangelog.Text = My.Resources.changelog_en
         End If
 
     End Sub
@@ -60,8 +60,7 @@ Public Class Info
                     Dim myHttpWebRequest As System.Net.HttpWebRequest = System.Net.HttpWebRequest.Create("http://www.vendor.example/database/sitelocker/versione.txt")
                     Dim myHttpWebResponse As System.Net.HttpWebResponse
                     myHttpWebResponse = myHttpWebRequest.GetResponse()
-                    Dim receviedStream As System.IO.Stream = myHttpWebResponse.GetResponseStream()
-                    Using Reader As System.IO.StreamReader = New System.IO.StreamReader(receviedStream)
+                    Using Reader As System.IO.StreamReader = New System.IO.StreamReader(myHttpWebResponse.GetResponseStream())
                         ver = Reader.ReadToEnd()
                     End Using
 
