@@ -61,19 +61,19 @@ Module operazioni
         varPersonal = 0
 
         Do While SQLiteDataReaderData.Read()
-            Dim product(4) As String
-            product(0) = SQLiteDataReaderData.Item(0)
-            product(1) = SQLiteDataReaderData.Item(1)
-            product(2) = SQLiteDataReaderData.Item(2)
-            product(3) = SQLiteDataReaderData.Item(3)
-            product(4) = SQLiteDataReaderData.Item(4)
+            Dim datiSito(4) As String
+            datiSito(0) = SQLiteDataReaderData.Item(0)
+            datiSito(1) = SQLiteDataReaderData.Item(1)
+            datiSito(2) = SQLiteDataReaderData.Item(2)
+            datiSito(3) = SQLiteDataReaderData.Item(3)
+            datiSito(4) = SQLiteDataReaderData.Item(4)
 
-            If product(1) = "lock" Then
-                product(1) = varStatoBloccato
+            If datiSito(1) = "lock" Then
+                datiSito(1) = varStatoBloccato
             End If
 
-            Dim col = New ListViewItem(product)
-            SiteLocker.lstElencoSiti.Items.Add(col)
+            Dim rigaSito = New ListViewItem(datiSito)
+            SiteLocker.lstElencoSiti.Items.Add(rigaSito)
 
             varPersonal += 1
 
@@ -94,8 +94,7 @@ Module operazioni
 
         'Salva la data nella variabile "datablocco"
         Dim datablocco As String
-        Dim SalvaData As Date = My.Computer.Clock.LocalTime
-        datablocco = SalvaData.Date
+        datablocco = My.Computer.Clock.LocalTime.Date
 
         If SiteLocker.txtWebSite.Text.Length = 0 Then
             Exit Sub
@@ -124,9 +123,9 @@ Module operazioni
         Try
             SQLiteCommandDB2.ExecuteNonQuery()
         Catch ex As Exception
-            If ex.Message.ToString.Contains("UNIQUE constraint failed: Websites.Name") = True Then
+            If ex.Message.Contains("UNIQUE constraint failed: Websites.Name") = True Then
                 MessageBox.Show(varInList)
-            ElseIf ex.Message.ToString.Contains("database is locked") = True Then
+            ElseIf ex.Message.Contains("database is locked") = True Then
                 MessageBox.Show(varDatabaseOccupato)
                 SQLiteCommandDB2.Dispose()
                 SQLiteConnectionDB2.Close()
@@ -180,7 +179,7 @@ Module operazioni
             'Modifica il file per rimuovere il sito web
             RimuoviSitodaHosts(SiteLocker.txtWebSite.Text)
         Catch ex As Exception
-            If ex.Message.ToString.Contains("database is locked") = True Then
+            If ex.Message.Contains("database is locked") = True Then
                 MessageBox.Show(varDatabaseOccupato)
             Else
                 MessageBox.Show(ex.Message)
@@ -225,32 +224,32 @@ Module operazioni
         SQLiteCommandDB4.CommandText = "SELECT * FROM Websites"
         Dim SQLiteDataReaderDB4 As SQLiteDataReader = SQLiteCommandDB4.ExecuteReader
         Do While SQLiteDataReaderDB4.Read()
-            Dim product2(4) As String
-            product2(0) = SQLiteDataReaderDB4.Item(0)
-            product2(1) = SQLiteDataReaderDB4.Item(1)
-            product2(2) = SQLiteDataReaderDB4.Item(2)
-            product2(3) = SQLiteDataReaderDB4.Item(3)
-            product2(4) = SQLiteDataReaderDB4.Item(4)
+            Dim datiSito(4) As String
+            datiSito(0) = SQLiteDataReaderDB4.Item(0)
+            datiSito(1) = SQLiteDataReaderDB4.Item(1)
+            datiSito(2) = SQLiteDataReaderDB4.Item(2)
+            datiSito(3) = SQLiteDataReaderDB4.Item(3)
+            datiSito(4) = SQLiteDataReaderDB4.Item(4)
             Try
                 SQLiteConnectionDB8.ConnectionString = "Data Source=" & System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\SiteLocker\personal_database.db3;"
                 SQLiteConnectionDB8.Open()
                 SQLiteCommandDB8 = SQLiteConnectionDB8.CreateCommand
                 SQLiteCommandDB8.CommandText = "INSERT INTO Websites (Name, Status, Reason, Date, Note) VALUES (@Name, @Status, @Reason, @Date, @Note)"
-                SQLiteCommandDB8.Parameters.AddWithValue("@Name", product2(0))
-                SQLiteCommandDB8.Parameters.AddWithValue("@Status", product2(1))
-                SQLiteCommandDB8.Parameters.AddWithValue("@Reason", product2(2))
-                SQLiteCommandDB8.Parameters.AddWithValue("@Date", product2(3))
-                SQLiteCommandDB8.Parameters.AddWithValue("@Note", product2(4))
+                SQLiteCommandDB8.Parameters.AddWithValue("@Name", datiSito(0))
+                SQLiteCommandDB8.Parameters.AddWithValue("@Status", datiSito(1))
+                SQLiteCommandDB8.Parameters.AddWithValue("@Reason", datiSito(2))
+                SQLiteCommandDB8.Parameters.AddWithValue("@Date", datiSito(3))
+                SQLiteCommandDB8.Parameters.AddWithValue("@Note", datiSito(4))
                 SQLiteCommandDB8.ExecuteNonQuery()
                 SQLiteCommandDB8.Dispose()
 
                 'Modifica il file Hosts
-                ModificaHosts(product2(0))
+                ModificaHosts(datiSito(0))
             Catch ex As Exception
-                If ex.Message.ToString.Contains("UNIQUE constraint failed: Websites.Name") = True Then
+                If ex.Message.Contains("UNIQUE constraint failed: Websites.Name") = True Then
 
                 Else
-                    If ex.Message.ToString.Contains("database is locked") = True Then
+                    If ex.Message.Contains("database is locked") = True Then
                         MessageBox.Show(varDatabaseOccupato)
                         SQLiteCommandDB8.Dispose()
                         SQLiteConnectionDB8.Close()
@@ -269,7 +268,7 @@ Module operazioni
 
     End Sub
 
-    'Funzione che importa un file ".fw"
+    'Funzione che importa un file ".slpf"
     Public Sub ImportaVecchioDatabase()
 
         Dim SQLiteConnectionDB5 As SQLiteConnection = New SQLiteConnection()
@@ -301,10 +300,10 @@ Module operazioni
                 'Modifica il file Hosts
                 ModificaHosts(SminuzzaFileImport(1))
             Catch ex As Exception
-                If ex.Message.ToString.Contains("UNIQUE constraint failed: Websites.Name") = True Then
+                If ex.Message.Contains("UNIQUE constraint failed: Websites.Name") = True Then
 
                 Else
-                    If ex.Message.ToString.Contains("database is locked") = True Then
+                    If ex.Message.Contains("database is locked") = True Then
                         MessageBox.Show(varDatabaseOccupato)
                         SQLiteCommandDB7.Dispose()
                         SQLiteConnectionDB5.Close()
@@ -340,10 +339,10 @@ Module operazioni
                 'Modifica il file Hosts
                 ModificaHosts(contenutoFile(i))
             Catch ex As Exception
-                If ex.Message.ToString.Contains("UNIQUE constraint failed: Websites.Name") = True Then
+                If ex.Message.Contains("UNIQUE constraint failed: Websites.Name") = True Then
 
                 Else
-                    If ex.Message.ToString.Contains("database is locked") = True Then
+                    If ex.Message.Contains("database is locked") = True Then
                         MessageBox.Show(varDatabaseOccupato)
                         SQLiteCommandDB6.Dispose()
                         SQLiteConnectionDB6.Close()
@@ -381,15 +380,15 @@ Module operazioni
         End If
 
         'Controlla lo stato del file Hosts
-        Dim GetAttributes As System.IO.FileAttributes = My.Computer.FileSystem.GetFileInfo(System.Environment.GetFolderPath(Environment.SpecialFolder.System) & "\drivers\etc\hosts").Attributes
+        Dim AttributiHosts As System.IO.FileAttributes = My.Computer.FileSystem.GetFileInfo(System.Environment.GetFolderPath(Environment.SpecialFolder.System) & "\drivers\etc\hosts").Attributes
         Dim ControlloHostsAttributes As Boolean = False
-        If GetAttributes.ToString.Contains("ReadOnly") = True Then
+        If AttributiHosts.ToString.Contains("ReadOnly") = True Then
             System.IO.File.SetAttributes(System.Environment.GetFolderPath(Environment.SpecialFolder.System) & "\drivers\etc\hosts", System.IO.FileAttributes.Normal)
             ControlloHostsAttributes = True
         End If
-        Dim ModificaHosts As String
-        ModificaHosts = My.Computer.FileSystem.ReadAllText(System.Environment.GetFolderPath(Environment.SpecialFolder.System) & "\drivers\etc\hosts")
-        If ModificaHosts.Contains("127.0.0.1 " & valoreSitoWeb & " # Zalvara SiteLocker") Then
+        Dim ContenutoHosts As String
+        ContenutoHosts = My.Computer.FileSystem.ReadAllText(System.Environment.GetFolderPath(Environment.SpecialFolder.System) & "\drivers\etc\hosts")
+        If ContenutoHosts.Contains("127.0.0.1 " & valoreSitoWeb & " # Zalvara SiteLocker") Then
             If ControlloHostsAttributes = True Then
                 System.IO.File.SetAttributes(System.Environment.GetFolderPath(Environment.SpecialFolder.System) & "\drivers\etc\hosts", System.IO.FileAttributes.ReadOnly)
             End If
@@ -431,21 +430,21 @@ Module operazioni
     Public Sub RimuoviSitodaHosts(ByVal valoreSitoWeb As String)
 
         'Controlla lo stato del file Hosts
-        Dim GetAttributes As System.IO.FileAttributes = My.Computer.FileSystem.GetFileInfo(System.Environment.GetFolderPath(Environment.SpecialFolder.System) & "\drivers\etc\hosts").Attributes
+        Dim AttributiHosts As System.IO.FileAttributes = My.Computer.FileSystem.GetFileInfo(System.Environment.GetFolderPath(Environment.SpecialFolder.System) & "\drivers\etc\hosts").Attributes
         Dim ControlloHostsAttributes As Boolean = False
-        If GetAttributes.ToString.Contains("ReadOnly") = True Then
+        If AttributiHosts.ToString.Contains("ReadOnly") = True Then
             System.IO.File.SetAttributes(System.Environment.GetFolderPath(Environment.SpecialFolder.System) & "\drivers\etc\hosts", System.IO.FileAttributes.Normal)
             ControlloHostsAttributes = True
         End If
-        Dim ModificaHosts As String
-        ModificaHosts = My.Computer.FileSystem.ReadAllText(System.Environment.GetFolderPath(Environment.SpecialFolder.System) & "\drivers\etc\hosts")
-        If ModificaHosts.Contains("127.0.0.1 " & valoreSitoWeb & " # Zalvara SiteLocker") Then
-            ModificaHosts = ModificaHosts.Replace("127.0.0.1 " & valoreSitoWeb & " # Zalvara SiteLocker", "")
+        Dim ContenutoHosts As String
+        ContenutoHosts = My.Computer.FileSystem.ReadAllText(System.Environment.GetFolderPath(Environment.SpecialFolder.System) & "\drivers\etc\hosts")
+        If ContenutoHosts.Contains("127.0.0.1 " & valoreSitoWeb & " # Zalvara SiteLocker") Then
+            ContenutoHosts = ContenutoHosts.Replace("127.0.0.1 " & valoreSitoWeb & " # Zalvara SiteLocker", "")
             MessageBox.Show(varUnlocked)
         Else
             MessageBox.Show(varNoList)
         End If
-        My.Computer.FileSystem.WriteAllText(System.Environment.GetFolderPath(Environment.SpecialFolder.System) & "\drivers\etc\hosts", ModificaHosts, False)
+        My.Computer.FileSystem.WriteAllText(System.Environment.GetFolderPath(Environment.SpecialFolder.System) & "\drivers\etc\hosts", ContenutoHosts, False)
         If ControlloHostsAttributes = True Then
             System.IO.File.SetAttributes(System.Environment.GetFolderPath(Environment.SpecialFolder.System) & "\drivers\etc\hosts", System.IO.FileAttributes.ReadOnly)
         End If
@@ -484,12 +483,10 @@ Module operazioni
         SQLiteCommandC.CommandText = "SELECT COUNT(Name) FROM Websites"
         Dim SQLiteDataReaderC As SQLiteDataReader = SQLiteCommandC.ExecuteReader
         SQLiteDataReaderC.Read()
-        Dim numeroOggettiString As String = SQLiteDataReaderC.Item(0)
+        numeroOggetti = SQLiteDataReaderC.Item(0)
         SQLiteDataReaderC.Close()
         SQLiteCommandC.Dispose()
         SQLiteConnectionC.Close()
-
-        numeroOggetti = numeroOggettiString
 
     End Sub
 
@@ -567,22 +564,22 @@ Module operazioni
         varPersonal = 0
 
         Do While SQLiteDataReaderDB.Read()
-            Dim product(4) As String
-            product(0) = SQLiteDataReaderDB.Item(0)
-            product(1) = SQLiteDataReaderDB.Item(1)
-            If product(1) = "lock" Then
-                product(1) = varStatoBloccato
-            ElseIf product(1) = "unlock" Then
-                product(1) = varStatoSbloccato
-            ElseIf product(1) = "inactive" Then
-                product(1) = varStatoInattivo
-            ElseIf product(1) = "dead" Then
-                product(1) = varStatoChiuso
+            Dim datiSito(4) As String
+            datiSito(0) = SQLiteDataReaderDB.Item(0)
+            datiSito(1) = SQLiteDataReaderDB.Item(1)
+            If datiSito(1) = "lock" Then
+                datiSito(1) = varStatoBloccato
+            ElseIf datiSito(1) = "unlock" Then
+                datiSito(1) = varStatoSbloccato
+            ElseIf datiSito(1) = "inactive" Then
+                datiSito(1) = varStatoInattivo
+            ElseIf datiSito(1) = "dead" Then
+                datiSito(1) = varStatoChiuso
             End If
-            product(2) = SQLiteDataReaderDB.Item(2)
-            product(3) = SQLiteDataReaderDB.Item(3)
-            Dim col = New ListViewItem(product)
-            Database_Zalvara.lstDatabaseZalvara.Items.Add(col)
+            datiSito(2) = SQLiteDataReaderDB.Item(2)
+            datiSito(3) = SQLiteDataReaderDB.Item(3)
+            Dim rigaSito = New ListViewItem(datiSito)
+            Database_Zalvara.lstDatabaseZalvara.Items.Add(rigaSito)
             varPersonal += 1
         Loop
 
@@ -603,59 +600,59 @@ Module operazioni
 
         Try
             If My.Computer.Network.Ping("www.zalvara.example", 1000) Then
-                Dim edv As Integer = 0
+                Dim versioneServer As Integer = 0
                 Dim myWebRequest As Net.HttpWebRequest = DirectCast(Net.WebRequest.Create("http://www.zalvara.example/database/sitelocker/signature/versione.txt"), System.Net.HttpWebRequest)
                 Dim myWebResponse As Net.HttpWebResponse = DirectCast(myWebRequest.GetResponse, System.Net.HttpWebResponse)
                 Using sReader As New System.IO.StreamReader(myWebResponse.GetResponseStream)
-                    edv = sReader.ReadToEnd()
+                    versioneServer = sReader.ReadToEnd()
                 End Using
 
-                If edv > My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Zalvara\SiteLocker", "ZalvaraDatabaseVersion", "0") Then
+                If versioneServer > My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Zalvara\SiteLocker", "ZalvaraDatabaseVersion", "0") Then
 
-                    My.Computer.Network.DownloadFile("http://www.zalvara.example/database/sitelocker/signature/" & edv & ".s3db", System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\SiteLocker\update.db3", "", "", False, 1000, True, Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
+                    My.Computer.Network.DownloadFile("http://www.zalvara.example/database/sitelocker/signature/" & versioneServer & ".s3db", System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\SiteLocker\update.db3", "", "", False, 1000, True, Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
 
                     Dim SQLiteConnectionUpdate As SQLiteConnection = New SQLiteConnection()
                     Dim SQLiteConnectionW As SQLiteConnection = New SQLiteConnection()
-                    Dim SQLiteCommand As SQLiteCommand
+                    Dim SQLiteCommandUpdate As SQLiteCommand
                     Dim SQLiteCommandX As New SQLiteCommand
                     SQLiteConnectionUpdate.ConnectionString = "Data Source=" & System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\SiteLocker\update.db3;"
                     SQLiteConnectionUpdate.Open()
-                    SQLiteCommand = SQLiteConnectionUpdate.CreateCommand
-                    SQLiteCommand.CommandText = "SELECT * FROM Websites"
-                    Dim SQLiteDataReader As SQLiteDataReader = SQLiteCommand.ExecuteReader
+                    SQLiteCommandUpdate = SQLiteConnectionUpdate.CreateCommand
+                    SQLiteCommandUpdate.CommandText = "SELECT * FROM Websites"
+                    Dim SQLiteDataReaderUpdate As SQLiteDataReader = SQLiteCommandUpdate.ExecuteReader
 
-                    Do While SQLiteDataReader.Read()
-                        Dim product2(3) As String
-                        product2(0) = SQLiteDataReader.Item(0)
-                        product2(1) = SQLiteDataReader.Item(1)
-                        product2(2) = SQLiteDataReader.Item(2)
-                        product2(3) = SQLiteDataReader.Item(3)
+                    Do While SQLiteDataReaderUpdate.Read()
+                        Dim datiSito(3) As String
+                        datiSito(0) = SQLiteDataReaderUpdate.Item(0)
+                        datiSito(1) = SQLiteDataReaderUpdate.Item(1)
+                        datiSito(2) = SQLiteDataReaderUpdate.Item(2)
+                        datiSito(3) = SQLiteDataReaderUpdate.Item(3)
                         Try
                             SQLiteConnectionW.ConnectionString = "Data Source=" & System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Zalvara\SiteLocker\zalvara_database.db3;Password=YOUR_DATABASE_PASSWORD;"
                             SQLiteConnectionW.Open()
                             SQLiteCommandX = SQLiteConnectionW.CreateCommand
                             SQLiteCommandX.CommandText = "SELECT * FROM Websites WHERE Name =@Name"
-                            SQLiteCommandX.Parameters.AddWithValue("@Name", product2(0))
+                            SQLiteCommandX.Parameters.AddWithValue("@Name", datiSito(0))
                             Dim Risultato As Integer = If(SQLiteCommandX.ExecuteScalar() Is Nothing, 0, 1)
                             If Risultato = 0 Then
 
                                 Dim SQLiteCommandY As SQLiteCommand = SQLiteConnectionW.CreateCommand
                                 SQLiteCommandY.CommandText = "INSERT INTO Websites (Name, Status, Reason, Date) VALUES (@Name, @Status, @Reason, @Date)"
-                                SQLiteCommandY.Parameters.AddWithValue("@Name", product2(0))
-                                SQLiteCommandY.Parameters.AddWithValue("@Status", product2(1))
-                                SQLiteCommandY.Parameters.AddWithValue("@Reason", product2(2))
-                                SQLiteCommandY.Parameters.AddWithValue("@Date", product2(3))
+                                SQLiteCommandY.Parameters.AddWithValue("@Name", datiSito(0))
+                                SQLiteCommandY.Parameters.AddWithValue("@Status", datiSito(1))
+                                SQLiteCommandY.Parameters.AddWithValue("@Reason", datiSito(2))
+                                SQLiteCommandY.Parameters.AddWithValue("@Date", datiSito(3))
                                 SQLiteCommandY.ExecuteNonQuery()
                                 SQLiteCommandY.Dispose()
 
                                 'Modifica il file Hosts
-                                ModificaHosts(product2(0))
+                                ModificaHosts(datiSito(0))
 
                             End If
                             SQLiteCommandX.Dispose()
                             SQLiteConnectionW.Close()
                         Catch ex As Exception
-                            If ex.Message.ToString.Contains("UNIQUE constraint failed: Websites.Name") = True Then
+                            If ex.Message.Contains("UNIQUE constraint failed: Websites.Name") = True Then
 
                             Else
                                 MessageBox.Show(ex.Message)
@@ -665,14 +662,13 @@ Module operazioni
                         End Try
                     Loop
 
-                    SQLiteDataReader.Close()
-                    SQLiteCommand.Dispose()
+                    SQLiteDataReaderUpdate.Close()
+                    SQLiteCommandUpdate.Dispose()
                     SQLiteConnectionUpdate.Close()
 
-                    My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\Software\Zalvara\SiteLocker", "ZalvaraDatabaseVersion", edv)
+                    My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\Software\Zalvara\SiteLocker", "ZalvaraDatabaseVersion", versioneServer)
 
-                    Dim QualeDB As Integer = 2
-                    ContaOggettiDatabase(QualeDB)
+                    ContaOggettiDatabase(2)
 
                     Database_Zalvara.lblDatabaseVersion.Text = varStatusDatabaseVersion & " " & My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Zalvara\SiteLocker", "ZalvaraDatabaseVersion", "0")
 
@@ -697,17 +693,17 @@ Module operazioni
     Public Sub SegnalaZalvara(ByVal sitoweb As String, ByVal motivo As String, ByVal data As String, ByVal note As String)
 
         Dim parte1, parte2, contenuto As String
-        Dim computername As String = My.Computer.Name.ToString
+        Dim computername As String = My.Computer.Name
         Dim host As String = System.Net.Dns.GetHostName()
         Try
             Dim ip As String = GetMyIP()
 
-            Dim LinguaArray() As String = ip.Split(New Char() {"<"c})
-            LinguaArray(3) = LinguaArray(3).Remove(0, 14)
-            LinguaArray(5) = LinguaArray(5).Remove(0, 11)
+            Dim IPArray() As String = ip.Split(New Char() {"<"c})
+            IPArray(3) = IPArray(3).Remove(0, 14)
+            IPArray(5) = IPArray(5).Remove(0, 11)
             parte1 = "Nome Computer :" & computername & vbNewLine & _
             "Host Name: " & host & vbNewLine & _
-            "Indirizzo IP: " & LinguaArray(5)
+            "Indirizzo IP: " & IPArray(5)
             parte2 = "Sito Web: " & sitoweb & vbNewLine & _
             "Motivo: " & motivo & vbNewLine & _
             "Data :" & data & vbNewLine & _
@@ -720,8 +716,7 @@ Module operazioni
                 values.Add("email", "SiteLocker@zalvara.example")
                 values.Add("subject", "SITE LOCKER: Sito Segnalato")
                 values.Add("message", contenuto)
-                Dim result() As Byte = web.UploadValues("http://www.zalvara.example/gestione/submit.php", "POST", values)
-                Dim responseAsString As String = (New System.Text.UTF8Encoding).GetString(result)
+                web.UploadValues("http://www.zalvara.example/gestione/submit.php", "POST", values)
             End Using
             MessageBox.Show(varSubmitDone & vbCrLf & varNomeSitoWeb & ": " & sitoweb & vbCrLf & varMotivoSitoWeb & ": " & motivo, varSubmitThanks)
         Catch ex As Exception
