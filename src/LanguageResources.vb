@@ -3,7 +3,7 @@ Imports System.Xml
 
 Module LanguageResources
 #Region "Languages"
-Public LanguageName, ZalvaraLockDialogText, ErrorDialogText, TitleText, ConfigValueOne, ConfigValueTwo, ConfigValueThree, ConfigValueFour, ConfigValueSix, ConfigValueFive, ConfigValueTwelve, ConfigValueThirteen, ConfigValueFourteen, ConfigValueEight, ConfigValueSeven, ConfigValueNine, ConfigValueTen, ConfigValueEleven, PersonalStatusText, DatabaseStatusText, SitesStatusText, DatabaseVersionStatusText, NodeText, ConfigValueFifteen, ConfigValueSixteen, ConfigValueSeventeen, ConfigValueEighteen, LockButtonText, UnlockButtonText As String
+Public LanguageName, ZalvaraLockDialogText, ErrorDialogText, NoUpdatesDialogText, NoConnectionDialogText, InListDialogText, UnlockedDialogText, NotListedDialogText, NoReasonDialogText, NoWebsiteDialogText, ConfigValueTwelve, ConfigValueThirteen, ConfigValueFourteen, SubmitThanksDialogText, SubmitDoneDialogText, WebsiteNameText, ReasonText, DatabaseLockedDialogText, PersonalStatusText, DatabaseStatusText, SitesStatusText, DatabaseVersionStatusText, NodeText, LockedStatusText, UnlockedStatusText, InactiveStatusText, ClosedStatusText, LockButtonText, UnlockButtonText As String
 
     ''' <summary>
     ''' Every tag read below must exist in the loaded file. GetElementsByTagName(...).Item(0)
@@ -13,27 +13,27 @@ Public LanguageName, ZalvaraLockDialogText, ErrorDialogText, TitleText, ConfigVa
     Public Sub LoadLanguage()
 
         'Language
-10: Dim languageCode As String = CType(My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Zalvara\SiteLocker", "Language", "eng"), String)
-20: Dim xmlDoc As New XmlDocument
+        Dim languageCode As String = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Zalvara\SiteLocker", "Language", "eng")
+        Dim xmlDoc As New XmlDocument
 
             If languageCode = "ita" Then
-        30: xmlDoc.Load(My.Application.Info.DirectoryPath & "\lang\ita.xml")
-        40: LanguageName = "Italiano"
+                xmlDoc.Load(My.Application.Info.DirectoryPath & "\lang\ita.xml")
+                LanguageName = "Italiano"
             ElseIf languageCode = "eng" Then
-        50: xmlDoc.Load(My.Application.Info.DirectoryPath & "\lang\eng.xml")
-        60: LanguageName = "English"
+                xmlDoc.Load(My.Application.Info.DirectoryPath & "\lang\eng.xml")
+                LanguageName = "English"
             ElseIf languageCode = "spa" Then
-        70: xmlDoc.Load(My.Application.Info.DirectoryPath & "\lang\spa.xml")
-        80: LanguageName = "Español"
+                xmlDoc.Load(My.Application.Info.DirectoryPath & "\lang\spa.xml")
+                LanguageName = "Español"
             ElseIf languageCode = "fra" Then
-        90: xmlDoc.Load(My.Application.Info.DirectoryPath & "\lang\fra.xml")
-        100: LanguageName = "Français"
+                xmlDoc.Load(My.Application.Info.DirectoryPath & "\lang\fra.xml")
+                LanguageName = "Français"
             ElseIf languageCode = "ger" Then
-        110: xmlDoc.Load(My.Application.Info.DirectoryPath & "\lang\ger.xml")
-        120: LanguageName = "Deutsch"
+                xmlDoc.Load(My.Application.Info.DirectoryPath & "\lang\ger.xml")
+                LanguageName = "Deutsch"
             ElseIf languageCode = "por" Then
-        130: xmlDoc.Load(My.Application.Info.DirectoryPath & "\lang\por.xml")
-        140: LanguageName = "Português"
+                xmlDoc.Load(My.Application.Info.DirectoryPath & "\lang\por.xml")
+                LanguageName = "Português"
             Else
 
                 ' Any code other than the six built-in ones is looked up in the lang folder. A
@@ -44,9 +44,9 @@ Public LanguageName, ZalvaraLockDialogText, ErrorDialogText, TitleText, ConfigVa
 
                 'Try to read the custom language file
                 Try
-145:                For index = 0 To languageFiles.Count - 1
+                For index = 0 To languageFiles.Count - 1
 
-146:                    xmlDoc.Load(languageFiles(index))
+                    xmlDoc.Load(languageFiles(index))
                     ' The code is the last seven characters of the path minus the extension. For
                     ' example "...\lang\nld.xml" gives "nld.xml", and removing four characters
                     ' from index 3 leaves "nld". File names therefore need a three-letter code
@@ -55,7 +55,7 @@ Public LanguageName, ZalvaraLockDialogText, ErrorDialogText, TitleText, ConfigVa
                     fileCode = fileCode.Remove(3, 4)
 
                     If languageCode = fileCode Then
-147:                    xmlDoc.Load(languageFiles(index))
+                        xmlDoc.Load(languageFiles(index))
                         ' A custom file must carry an info_language element. Without it, InnerText
                         ' on Nothing throws, and the Catch below falls back to English.
                         LanguageName = xmlDoc.GetElementsByTagName("info_language").Item(0).InnerText
@@ -64,14 +64,14 @@ Public LanguageName, ZalvaraLockDialogText, ErrorDialogText, TitleText, ConfigVa
                     ' No file carries the code: English, as in the Catch below.
                     If index = languageFiles.Count - 1 Then Throw New System.IO.FileNotFoundException(languageCode)
 
-148:            Next
+                Next
                 Catch ex As Exception
 
                     ' Any exception during the scan lands here, from an unreadable XML file, a
                     ' short file name, a missing info_language tag or a code that no file carries.
                     ' The English file is then loaded instead.
                     MessageBox.Show("Cannot load the language. English language will set as default", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-149:                xmlDoc.Load(My.Application.Info.DirectoryPath & "\lang\eng.xml")
+                    xmlDoc.Load(My.Application.Info.DirectoryPath & "\lang\eng.xml")
                     LanguageName = "English"
 
                 End Try
@@ -81,55 +81,55 @@ Public LanguageName, ZalvaraLockDialogText, ErrorDialogText, TitleText, ConfigVa
 
 
         'Main Dialog
-150:    aq.__n8a8de823d5ed3e12746a62ef.Text = xmlDoc.GetElementsByTagName("menu_file").Item(0).InnerText
-160:    aq.__nbbf3f11cb5b43e700273a78d.Text = xmlDoc.GetElementsByTagName("menu_database").Item(0).InnerText
-170:    aq.__n380918b946a526640a40df5d.Text = xmlDoc.GetElementsByTagName("menu_exit").Item(0).InnerText
+        aq.__n8a8de823d5ed3e12746a62ef.Text = xmlDoc.GetElementsByTagName("menu_file").Item(0).InnerText
+        aq.__nbbf3f11cb5b43e700273a78d.Text = xmlDoc.GetElementsByTagName("menu_database").Item(0).InnerText
+        aq.__n380918b946a526640a40df5d.Text = xmlDoc.GetElementsByTagName("menu_exit").Item(0).InnerText
 
-180:    aq.__n5feceb66ffc86f38d952786c.Text = xmlDoc.GetElementsByTagName("menu_website").Item(0).InnerText
-190:    aq.__nd4735e3a265e16eee03f5971.Text = xmlDoc.GetElementsByTagName("menu_forum").Item(0).InnerText
-200:    aq.__n6b86b273ff34fce19d6b804e.Text = xmlDoc.GetElementsByTagName("menu_info").Item(0).InnerText
+        aq.__n5feceb66ffc86f38d952786c.Text = xmlDoc.GetElementsByTagName("menu_website").Item(0).InnerText
+        aq.__nd4735e3a265e16eee03f5971.Text = xmlDoc.GetElementsByTagName("menu_forum").Item(0).InnerText
+        aq.__n6b86b273ff34fce19d6b804e.Text = xmlDoc.GetElementsByTagName("menu_info").Item(0).InnerText
 
-210:    aq.__nb6b0b94b1eeca3d159f819eb.Text = xmlDoc.GetElementsByTagName("options_title").Item(0).InnerText
-220:    aq.__na15404e63ce3f42a39088771.Text = xmlDoc.GetElementsByTagName("text_websitelink").Item(0).InnerText
-230:    aq.__n62b67e1f685b7fef51102005.Text = xmlDoc.GetElementsByTagName("button_lock").Item(0).InnerText
+        aq.__nb6b0b94b1eeca3d159f819eb.Text = xmlDoc.GetElementsByTagName("options_title").Item(0).InnerText
+        aq.__na15404e63ce3f42a39088771.Text = xmlDoc.GetElementsByTagName("text_websitelink").Item(0).InnerText
+        aq.__n62b67e1f685b7fef51102005.Text = xmlDoc.GetElementsByTagName("button_lock").Item(0).InnerText
         ' LockButtonText and this button both read button_lock, so the stored text and the button
         ' label match after loading.
         LockButtonText = xmlDoc.GetElementsByTagName("button_lock").Item(0).InnerText
-240:    aq.__n3330e5ba53cb09ab97dd287a.Text = xmlDoc.GetElementsByTagName("button_lockplus").Item(0).InnerText
-250:    aq.__nb4fe151e413445357b1c0935.Text = xmlDoc.GetElementsByTagName("button_unlock").Item(0).InnerText
+        aq.__n3330e5ba53cb09ab97dd287a.Text = xmlDoc.GetElementsByTagName("button_lockplus").Item(0).InnerText
+        aq.__nb4fe151e413445357b1c0935.Text = xmlDoc.GetElementsByTagName("button_unlock").Item(0).InnerText
         ' UnlockButtonText holds the same button_unlock text that is set on both unlock buttons.
         UnlockButtonText = xmlDoc.GetElementsByTagName("button_unlock").Item(0).InnerText
-260:    aq.__n09fc96082d34c2dfc1295d92.Text = xmlDoc.GetElementsByTagName("button_import").Item(0).InnerText
-270:    aq.__nbb7208bc9b5d7c04f1236a82.Text = xmlDoc.GetElementsByTagName("button_export").Item(0).InnerText
+        aq.__n09fc96082d34c2dfc1295d92.Text = xmlDoc.GetElementsByTagName("button_import").Item(0).InnerText
+        aq.__nbb7208bc9b5d7c04f1236a82.Text = xmlDoc.GetElementsByTagName("button_export").Item(0).InnerText
 
-280:    SiteLockForm.SaveButton.Text = xmlDoc.GetElementsByTagName("button_save").Item(0).InnerText
+        SiteLockForm.SaveButton.Text = xmlDoc.GetElementsByTagName("button_save").Item(0).InnerText
 
-290:    aq.__nee17b0047b7589b9069938d8.Text = xmlDoc.GetElementsByTagName("button_unlock").Item(0).InnerText
-300:    aq.__ncdf652152e3cd5a51823e2e8.Text = xmlDoc.GetElementsByTagName("button_edit").Item(0).InnerText
-310:    aq.__n6534cd9a60e19083c305bbc0.Text = xmlDoc.GetElementsByTagName("button_report").Item(0).InnerText
+        aq.__nee17b0047b7589b9069938d8.Text = xmlDoc.GetElementsByTagName("button_unlock").Item(0).InnerText
+        aq.__ncdf652152e3cd5a51823e2e8.Text = xmlDoc.GetElementsByTagName("button_edit").Item(0).InnerText
+        aq.__n6534cd9a60e19083c305bbc0.Text = xmlDoc.GetElementsByTagName("button_report").Item(0).InnerText
 
-320:    SitesStatusText = xmlDoc.GetElementsByTagName("status_sites").Item(0).InnerText
-330:    PersonalStatusText = xmlDoc.GetElementsByTagName("status_personal").Item(0).InnerText
-340:    DatabaseStatusText = xmlDoc.GetElementsByTagName("status_database").Item(0).InnerText
-350:    DatabaseVersionStatusText = xmlDoc.GetElementsByTagName("status_databaseversion").Item(0).InnerText
+        SitesStatusText = xmlDoc.GetElementsByTagName("status_sites").Item(0).InnerText
+        PersonalStatusText = xmlDoc.GetElementsByTagName("status_personal").Item(0).InnerText
+        DatabaseStatusText = xmlDoc.GetElementsByTagName("status_database").Item(0).InnerText
+        DatabaseVersionStatusText = xmlDoc.GetElementsByTagName("status_databaseversion").Item(0).InnerText
         ErrorDialogText = xmlDoc.GetElementsByTagName("dialog_error").Item(0).InnerText
         ZalvaraLockDialogText = xmlDoc.GetElementsByTagName("dialog_zalvara_lock").Item(0).InnerText
 
         '' Custom Text
-        TitleText = xmlDoc.GetElementsByTagName(ErrorMessages.la()).Item(0).InnerText
+        NoUpdatesDialogText = xmlDoc.GetElementsByTagName(ErrorMessages.la()).Item(0).InnerText
         ' Tag names come from ErrorMessages methods, so each one must name a tag present in every
         ' language file.
-        ConfigValueOne = xmlDoc.GetElementsByTagName(ErrorMessages.lb()).Item(0).InnerText
-        ConfigValueTwo = xmlDoc.GetElementsByTagName(ErrorMessages.lc()).Item(0).InnerText
-        ConfigValueThree = xmlDoc.GetElementsByTagName(ErrorMessages.ld()).Item(0).InnerText
-        ConfigValueFour = xmlDoc.GetElementsByTagName(ErrorMessages.le()).Item(0).InnerText
-        ConfigValueFive = xmlDoc.GetElementsByTagName(ErrorMessages.lf()).Item(0).InnerText
-        ConfigValueSix = xmlDoc.GetElementsByTagName(ErrorMessages.lg()).Item(0).InnerText
-        ConfigValueSeven = xmlDoc.GetElementsByTagName(ErrorMessages.lh()).Item(0).InnerText
-        ConfigValueEight = xmlDoc.GetElementsByTagName(ErrorMessages.li()).Item(0).InnerText
-        ConfigValueNine = xmlDoc.GetElementsByTagName(ErrorMessages.lj()).Item(0).InnerText
-        ConfigValueTen = xmlDoc.GetElementsByTagName(ErrorMessages.lk()).Item(0).InnerText
-        ConfigValueEleven = xmlDoc.GetElementsByTagName(ErrorMessages.ll()).Item(0).InnerText
+        NoConnectionDialogText = xmlDoc.GetElementsByTagName(ErrorMessages.lb()).Item(0).InnerText
+        InListDialogText = xmlDoc.GetElementsByTagName(ErrorMessages.lc()).Item(0).InnerText
+        UnlockedDialogText = xmlDoc.GetElementsByTagName(ErrorMessages.ld()).Item(0).InnerText
+        NotListedDialogText = xmlDoc.GetElementsByTagName(ErrorMessages.le()).Item(0).InnerText
+        NoWebsiteDialogText = xmlDoc.GetElementsByTagName(ErrorMessages.lf()).Item(0).InnerText
+        NoReasonDialogText = xmlDoc.GetElementsByTagName(ErrorMessages.lg()).Item(0).InnerText
+        SubmitDoneDialogText = xmlDoc.GetElementsByTagName(ErrorMessages.lh()).Item(0).InnerText
+        SubmitThanksDialogText = xmlDoc.GetElementsByTagName(ErrorMessages.li()).Item(0).InnerText
+        WebsiteNameText = xmlDoc.GetElementsByTagName(ErrorMessages.lj()).Item(0).InnerText
+        ReasonText = xmlDoc.GetElementsByTagName(ErrorMessages.lk()).Item(0).InnerText
+        DatabaseLockedDialogText = xmlDoc.GetElementsByTagName(ErrorMessages.ll()).Item(0).InnerText
         ' The lj, lk and lm tags are each shared by several controls. Changing one of those
         ' translations relabels all of them.
         My.Forms.aq.__nef2d127de37b942baad06145.Text = xmlDoc.GetElementsByTagName(ErrorMessages.lj()).Item(0).InnerText
@@ -154,14 +154,14 @@ Public LanguageName, ZalvaraLockDialogText, ErrorDialogText, TitleText, ConfigVa
         My.Forms.an.__n09fc96082d34c2dfc1295d92.Text = xmlDoc.GetElementsByTagName(ErrorMessages.lm()).Item(0).InnerText
         My.Forms.an.__nbb7208bc9b5d7c04f1236a82.Text = xmlDoc.GetElementsByTagName(ErrorMessages.lk()).Item(0).InnerText
         My.Forms.an.__nbbf3f11cb5b43e700273a78d.Text = xmlDoc.GetElementsByTagName(ErrorMessages.lz()).Item(0).InnerText
-        ConfigValueFifteen = xmlDoc.GetElementsByTagName(ErrorMessages.ma()).Item(0).InnerText
-        ConfigValueSixteen = xmlDoc.GetElementsByTagName(ErrorMessages.mb()).Item(0).InnerText
-        ConfigValueSeventeen = xmlDoc.GetElementsByTagName(ErrorMessages.mc()).Item(0).InnerText
-        ConfigValueEighteen = xmlDoc.GetElementsByTagName(ErrorMessages.md()).Item(0).InnerText
+        LockedStatusText = xmlDoc.GetElementsByTagName(ErrorMessages.ma()).Item(0).InnerText
+        UnlockedStatusText = xmlDoc.GetElementsByTagName(ErrorMessages.mb()).Item(0).InnerText
+        InactiveStatusText = xmlDoc.GetElementsByTagName(ErrorMessages.mc()).Item(0).InnerText
+        ClosedStatusText = xmlDoc.GetElementsByTagName(ErrorMessages.md()).Item(0).InnerText
 
         'Add Site
         My.Forms.SiteLockForm.Text = xmlDoc.GetElementsByTagName(ErrorMessages.me()).Item(0).InnerText
-        ' The same lj tag as ConfigValueNine, with a colon added for use as a field label.
+        ' The same lj tag as WebsiteNameText, with a colon added for use as a field label.
         My.Forms.SiteLockForm.WebsiteLabel.Text = xmlDoc.GetElementsByTagName(ErrorMessages.lj()).Item(0).InnerText & ":"
         My.Forms.SiteLockForm.ReasonLabel.Text = xmlDoc.GetElementsByTagName("database_reason").Item(0).InnerText & ":"
         My.Forms.SiteLockForm.DateLabel.Text = xmlDoc.GetElementsByTagName("database_date").Item(0).InnerText & ":"

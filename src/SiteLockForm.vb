@@ -34,50 +34,50 @@ Public Class SiteLockForm
     ''' </summary>
     Public Function BuildReasons() As String
         Dim i As Integer
-        Dim strStatus As String
-        strStatus = ""
+        Dim strReasons As String
+        strReasons = ""
         i = 0
         If AdvertisingCheck.Checked = True Then
-            strStatus += "Adv"
+            strReasons += "Adv"
             i = i + 1
         End If
         If MalwareCheck.Checked = True Then
             If i > 0 Then
-                strStatus += ", Malware"
+                strReasons += ", Malware"
                 i = i + 1
             Else
-                strStatus += "Malware"
+                strReasons += "Malware"
                 i = i + 1
             End If
         End If
         If ScamCheck.Checked = True Then
             If i > 0 Then
-                strStatus = strStatus + ErrorMessages.ja
+                strReasons = strReasons + ErrorMessages.ja
                 i = i + 1
             Else
-                strStatus += ErrorMessages.ix
+                strReasons += ErrorMessages.ix
                 i = i + 1
             End If
         End If
         If SpamCheck.Checked = True Then
             If i > 0 Then
-                strStatus = strStatus + ErrorMessages.jb
+                strReasons = strReasons + ErrorMessages.jb
                 i = i + 1
             Else
-                strStatus += ErrorMessages.hs
+                strReasons += ErrorMessages.hs
                 i = i + 1
             End If
         End If
         If CookiesCheck.Checked = True Then
             If i > 0 Then
-                strStatus += ErrorMessages.jc
+                strReasons += ErrorMessages.jc
                 i = i + 1
             Else
-                strStatus += ErrorMessages.hw
+                strReasons += ErrorMessages.hw
                 i = i + 1
             End If
         End If
-        Return (strStatus)
+        Return (strReasons)
     End Function
 
 
@@ -85,10 +85,10 @@ Public Class SiteLockForm
         ' A report needs a site and at least one reason; the site is sent as typed, without
         ' lowercasing or scheme removal.
         Select Case WebsiteInput.TextLength
-            Case 0 : MessageBox.Show(LanguageResources.ConfigValueFive, LanguageResources.ErrorDialogText, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Case 0 : MessageBox.Show(LanguageResources.NoWebsiteDialogText, LanguageResources.ErrorDialogText, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Case Else
                 If AdvertisingCheck.Checked = False And MalwareCheck.Checked = False And ScamCheck.Checked = False And SpamCheck.Checked = False And CookiesCheck.Checked = False Then
-                    MessageBox.Show(LanguageResources.ConfigValueSix, LanguageResources.ErrorDialogText, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show(LanguageResources.NoReasonDialogText, LanguageResources.ErrorDialogText, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Else
                     WebsiteLocker.SendReport(WebsiteInput.Text, BuildReasons(), CStr(DatePicker.Value), NoteTextBox.Text)
                 End If
@@ -114,35 +114,35 @@ Public Class SiteLockForm
             Exit Sub
         End If
         Dim DBConnection As New SQLiteConnection
-        Dim tmpConnection As New SQLiteCommand
+        Dim DBCommand As New SQLiteCommand
         Try
             DBConnection.ConnectionString = "Data Source=" + Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\Zalvara\SiteLocker\personal_database.db3;"
             DBConnection.Open()
-            tmpConnection = DBConnection.CreateCommand
-            tmpConnection.CommandText = "INSERT INTO Websites (Name, Status, Reason, Date, Note) VALUES (@Name, 'lock', @Reason, @Date, @Note)"
-            tmpConnection.Parameters.AddWithValue("@Name", WebsiteInput.Text)
+            DBCommand = DBConnection.CreateCommand
+            DBCommand.CommandText = "INSERT INTO Websites (Name, Status, Reason, Date, Note) VALUES (@Name, 'lock', @Reason, @Date, @Note)"
+            DBCommand.Parameters.AddWithValue("@Name", WebsiteInput.Text)
             ' Reasons stays Nothing unless SaveButton_Click ran first; it is then stored as an
             ' empty string.
-            tmpConnection.Parameters.AddWithValue("@Reason", If(Reasons, ""))
+            DBCommand.Parameters.AddWithValue("@Reason", If(Reasons, ""))
             ' Only the date part is kept, and CStr formats it with the current culture, so the
             ' stored text depends on regional settings.
-            tmpConnection.Parameters.AddWithValue("@Date", CStr(DatePicker.Value.Date))
-            tmpConnection.Parameters.AddWithValue("@Note", NoteTextBox.Text)
-            tmpConnection.ExecuteNonQuery()
-            tmpConnection.Dispose()
+            DBCommand.Parameters.AddWithValue("@Date", CStr(DatePicker.Value.Date))
+            DBCommand.Parameters.AddWithValue("@Note", NoteTextBox.Text)
+            DBCommand.ExecuteNonQuery()
+            DBCommand.Dispose()
             DBConnection.Close()
             ' The hosts entry is added only after the insert succeeds; a duplicate name or a
             ' locked database jumps to Catch and skips it.
             WebsiteLocker.AddHostsEntry(WebsiteInput.Text)
         Catch ex As Exception
-            tmpConnection.Dispose()
+            DBCommand.Dispose()
             DBConnection.Close()
             ' Errors are told apart by the SQLite message text; a duplicate Name shows its own
             ' message.
-            If ex.Message.ToString().Contains("column Name is not unique") Then
-                MessageBox.Show(LanguageResources.ConfigValueTwo)
-            ElseIf ex.Message.ToString().Contains("database is locked") Then
-                MessageBox.Show(LanguageResources.ConfigValueEleven)
+            If ex.Message.Contains("column Name is not unique") Then
+                MessageBox.Show(LanguageResources.InListDialogText)
+            ElseIf ex.Message.Contains("database is locked") Then
+                MessageBox.Show(LanguageResources.DatabaseLockedDialogText)
             Else
                 MessageBox.Show(ex.Message)
             End If
@@ -167,26 +167,26 @@ Public Class SiteLockForm
             Exit Sub
         End If
         Dim DBConnection As New SQLiteConnection
-        Dim tmpConnection As New SQLiteCommand
+        Dim DBCommand As New SQLiteCommand
         Try
             DBConnection.ConnectionString = "Data Source=" + Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\Zalvara\SiteLocker\personal_database.db3;"
             DBConnection.Open()
-            tmpConnection = DBConnection.CreateCommand
+            DBCommand = DBConnection.CreateCommand
             ' The row is found by the normalized name, so the name itself never changes here; if
             ' no row matches, nothing is updated and no message appears.
-            tmpConnection.CommandText = "UPDATE Websites SET Name=@Name, Status ='lock', Reason=@Reason, Date=@Date, Note=@Note WHERE Name=@Name"
-            tmpConnection.Parameters.AddWithValue("@Name", WebsiteInput.Text)
-            tmpConnection.Parameters.AddWithValue("@Reason", If(Reasons, ""))
-            tmpConnection.Parameters.AddWithValue("@Date", CStr(DatePicker.Value.Date))
-            tmpConnection.Parameters.AddWithValue("@Note", NoteTextBox.Text)
-            tmpConnection.ExecuteNonQuery()
-            tmpConnection.Dispose()
+            DBCommand.CommandText = "UPDATE Websites SET Name=@Name, Status ='lock', Reason=@Reason, Date=@Date, Note=@Note WHERE Name=@Name"
+            DBCommand.Parameters.AddWithValue("@Name", WebsiteInput.Text)
+            DBCommand.Parameters.AddWithValue("@Reason", If(Reasons, ""))
+            DBCommand.Parameters.AddWithValue("@Date", CStr(DatePicker.Value.Date))
+            DBCommand.Parameters.AddWithValue("@Note", NoteTextBox.Text)
+            DBCommand.ExecuteNonQuery()
+            DBCommand.Dispose()
             DBConnection.Close()
         Catch ex As Exception
-            tmpConnection.Dispose()
+            DBCommand.Dispose()
             DBConnection.Close()
-            If ex.Message.ToString().Contains("column Name is not unique") Then
-                MessageBox.Show(LanguageResources.ConfigValueTwo)
+            If ex.Message.Contains("column Name is not unique") Then
+                MessageBox.Show(LanguageResources.InListDialogText)
             Else
                 MessageBox.Show(ex.Message)
             End If

@@ -58,7 +58,7 @@ Module WebsiteLocker
             strArray(4) = rd.Item(4)
 
             If strArray(1) = "lock" Then
-                strArray(1) = LanguageResources.ConfigValueFifteen
+                strArray(1) = LanguageResources.LockedStatusText
             End If
 
             Dim item As New ListViewItem(strArray)
@@ -116,10 +116,10 @@ Module WebsiteLocker
         Try
             cmd.ExecuteNonQuery()
         Catch ex As Exception
-            If (ex.Message.ToString.Contains(ErrorMessages.mq())) Then
-                MessageBox.Show(LanguageResources.ConfigValueTwo)
-            ElseIf (ex.Message.ToString.Contains(ErrorMessages.mr())) Then
-                MessageBox.Show(LanguageResources.ConfigValueEleven)
+            If (ex.Message.Contains(ErrorMessages.mq())) Then
+                MessageBox.Show(LanguageResources.InListDialogText)
+            ElseIf (ex.Message.Contains(ErrorMessages.mr())) Then
+                MessageBox.Show(LanguageResources.DatabaseLockedDialogText)
                 cmd.Dispose()
                 cnn.Close()
                 Return
@@ -168,8 +168,8 @@ Module WebsiteLocker
             cnn.Close()
             RemoveHostsEntry(Formprincipale.TextBox1.Text)
         Catch ex As Exception
-            If (ex.Message.ToString.Contains("database is locked")) Then
-                MessageBox.Show(LanguageResources.ConfigValueEleven)
+            If (ex.Message.Contains("database is locked")) Then
+                MessageBox.Show(LanguageResources.DatabaseLockedDialogText)
             Else
                 MessageBox.Show(ex.Message)
             End If
@@ -233,9 +233,9 @@ Module WebsiteLocker
                 cmd.Dispose()
                 AddHostsEntry(fileContent(0))
             Catch ex As Exception
-                If (ex.Message.ToString.Contains("column Name is not unique")) Then
-                ElseIf (ex.Message.ToString.Contains("database is locked")) Then
-                    MessageBox.Show(LanguageResources.ConfigValueEleven)
+                If (ex.Message.Contains("column Name is not unique")) Then
+                ElseIf (ex.Message.Contains("database is locked")) Then
+                    MessageBox.Show(LanguageResources.DatabaseLockedDialogText)
                     cmd.Dispose()
                     cnn.Close()
                     Exit While
@@ -254,8 +254,8 @@ Module WebsiteLocker
     Public Sub ImportFromTextFile()
         Dim cmd As SQLiteCommand
         Dim cnn As New SQLiteConnection
-        Dim output2 As String = My.Computer.FileSystem.ReadAllText(Formprincipale.OpenFileDialog1.FileName)
-        Dim strRow() As String = output2.Split("["c)
+        Dim fileText As String = My.Computer.FileSystem.ReadAllText(Formprincipale.OpenFileDialog1.FileName)
+        Dim strRow() As String = fileText.Split("["c)
         For i As Integer = 1 To strRow.Length - 1
             Dim strRow2() As String = strRow(i).Split(CChar(Environment.NewLine))
             strRow2(1) = strRow2(1).Remove(0, 8).Trim("<", ">")
@@ -281,9 +281,9 @@ Module WebsiteLocker
                 cmd.ExecuteNonQuery()
                 AddHostsEntry(strRow2(1))
             Catch ex As Exception
-                If (ex.Message.ToString.Contains(ErrorMessages.mq())) Then
-                ElseIf (ex.Message.ToString.Contains(ErrorMessages.mr())) Then
-                    MessageBox.Show(LanguageResources.ConfigValueEleven)
+                If (ex.Message.Contains(ErrorMessages.mq())) Then
+                ElseIf (ex.Message.Contains(ErrorMessages.mr())) Then
+                    MessageBox.Show(LanguageResources.DatabaseLockedDialogText)
                     cmd.Dispose()
                     cnn.Close()
                     Return
@@ -318,9 +318,9 @@ Module WebsiteLocker
                 cmd.ExecuteNonQuery()
                 AddHostsEntry(line)
             Catch ex As Exception
-                If (ex.Message.ToString.Contains(ErrorMessages.mq())) Then
-                ElseIf (ex.Message.ToString.Contains(ErrorMessages.mr())) Then
-                    MessageBox.Show(LanguageResources.ConfigValueEleven)
+                If (ex.Message.Contains(ErrorMessages.mq())) Then
+                ElseIf (ex.Message.Contains(ErrorMessages.mr())) Then
+                    MessageBox.Show(LanguageResources.DatabaseLockedDialogText)
                     cmd.Dispose()
                     cnn.Close()
                     Return
@@ -345,16 +345,15 @@ Module WebsiteLocker
 
     Public Sub BackupDatabase()
         If Formprincipale.SaveFileDialog1.ShowDialog() = DialogResult.OK Then
-            Dim input As String = Formprincipale.SaveFileDialog1.FileName
-            Dim output2 As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + ErrorMessages.mf()
+            Dim destination As String = Formprincipale.SaveFileDialog1.FileName
+            Dim source As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + ErrorMessages.mf()
 
-            FileCopy(output2, input)
+            FileCopy(source, destination)
 
             If My.Computer.FileSystem.FileExists(Formprincipale.SaveFileDialog1.FileName) = True Then
                 MessageBox.Show(ErrorMessages.na())
             Else
-                Dim error100 As String = ErrorMessages.nb()
-                MessageBox.Show(error100)
+                MessageBox.Show(ErrorMessages.nb())
             End If
 
         End If
@@ -408,9 +407,9 @@ Module WebsiteLocker
         'Delete the website
         If HostFile.Contains(ErrorMessages.my() & Value & ErrorMessages.mz()) Then
             HostFile = HostFile.Replace(ErrorMessages.my() + Value + ErrorMessages.mz(), "")
-            MessageBox.Show(LanguageResources.ConfigValueThree)
+            MessageBox.Show(LanguageResources.UnlockedDialogText)
         Else
-            Dim dialogo As DialogResult = MessageBox.Show(LanguageResources.ConfigValueFour)
+            MessageBox.Show(LanguageResources.NotListedDialogText)
         End If
 
         My.Computer.FileSystem.WriteAllText(Environment.GetFolderPath(Environment.SpecialFolder.System) & "\drivers\etc\hosts", HostFile, False)
@@ -441,15 +440,14 @@ Module WebsiteLocker
         cmd.CommandText = "SELECT COUNT(Name) FROM Websites"
         Dim rd As SQLiteDataReader = cmd.ExecuteReader
         rd.Read()
-        Dim count As String = rd.Item(0)
+        SharedState.de = rd.Item(0)
         rd.Close()
         cmd.Dispose()
         cnn.Close()
-        SharedState.de = count
     End Sub
 
-    Public Sub ShowEditDialog(ByVal Value As Integer, ByVal Website As String, ByVal State As String, ByVal Time As String, ByVal Reason As String)
-        Select Case Value
+    Public Sub ShowEditDialog(ByVal Mode As Integer, ByVal Website As String, ByVal Reasons As String, ByVal Time As String, ByVal Note As String)
+        Select Case Mode
             Case 0
                 LocklistWebsites.TextBox1.Text = Website
                 LocklistWebsites.TextBox1.Enabled = True
@@ -464,33 +462,33 @@ Module WebsiteLocker
                 LocklistWebsites.TextBox1.Text = Website
                 LocklistWebsites.TextBox1.Enabled = False
                 LocklistWebsites.TextBox1.BackColor = Color.LightGray
-                If State.Contains(ErrorMessages.nc()) Then
+                If Reasons.Contains(ErrorMessages.nc()) Then
                     LocklistWebsites.CheckBox1.Checked = True
                 Else
                     LocklistWebsites.CheckBox1.Checked = False
                 End If
-                If State.Contains(ErrorMessages.hu()) Then
+                If Reasons.Contains(ErrorMessages.hu()) Then
                     LocklistWebsites.CheckBox2.Checked = True
                 Else
                     LocklistWebsites.CheckBox2.Checked = False
                 End If
-                If State.Contains(ErrorMessages.ix()) Then
+                If Reasons.Contains(ErrorMessages.ix()) Then
                     LocklistWebsites.CheckBox3.Checked = True
                 Else
                     LocklistWebsites.CheckBox3.Checked = False
                 End If
-                If State.Contains(ErrorMessages.hs()) Then
+                If Reasons.Contains(ErrorMessages.hs()) Then
                     LocklistWebsites.CheckBox4.Checked = True
                 Else
                     LocklistWebsites.CheckBox4.Checked = False
                 End If
-                If State.Contains(ErrorMessages.hw()) Then
+                If Reasons.Contains(ErrorMessages.hw()) Then
                     LocklistWebsites.CheckBox5.Checked = True
                 Else
                     LocklistWebsites.CheckBox5.Checked = False
                 End If
                 LocklistWebsites.DateTimePicker1.Value = Time
-                LocklistWebsites.TextBox2.Text = Reason
+                LocklistWebsites.TextBox2.Text = Note
                 LocklistWebsites.ShowDialog()
         End Select
     End Sub
@@ -515,18 +513,18 @@ Module WebsiteLocker
             strArray(0) = rd(0)
             strArray(1) = rd(1)
             If strArray(1) = ErrorMessages.nd() Then
-                strArray(1) = LanguageResources.ConfigValueFifteen
+                strArray(1) = LanguageResources.LockedStatusText
             ElseIf strArray(1) = ErrorMessages.ne() Then
-                strArray(1) = LanguageResources.ConfigValueSixteen
+                strArray(1) = LanguageResources.UnlockedStatusText
             ElseIf strArray(1) = ErrorMessages.nf() Then
-                strArray(1) = LanguageResources.ConfigValueSeventeen
+                strArray(1) = LanguageResources.InactiveStatusText
             ElseIf strArray(1) = ErrorMessages.ng() Then
-                strArray(1) = LanguageResources.ConfigValueEighteen
+                strArray(1) = LanguageResources.ClosedStatusText
             End If
             strArray(2) = rd(2)
             strArray(3) = rd(3)
-            Dim listaccount As New ListViewItem(strArray)
-            Formlocked.ListView1.Items.Add(listaccount)
+            Dim item As New ListViewItem(strArray)
+            Formlocked.ListView1.Items.Add(item)
             SharedState.dc += 1
         Loop
         rd.Close()
@@ -549,9 +547,9 @@ Module WebsiteLocker
             If My.Computer.Network.Ping("www.zalvara.it", 1000) Then
 
                 Dim currentversionnumber As Integer = 0
-                Dim fbw As HttpWebRequest = WebRequest.Create("http://www.zalvara.it/database/sitelocker/signature/versione.txt")
-                Dim fbResponse As HttpWebResponse = fbw.GetResponse()
-                Using sReader As StreamReader = New StreamReader(fbResponse.GetResponseStream())
+                Dim request As HttpWebRequest = WebRequest.Create("http://www.zalvara.it/database/sitelocker/signature/versione.txt")
+                Dim response As HttpWebResponse = request.GetResponse()
+                Using sReader As StreamReader = New StreamReader(response.GetResponseStream())
                     currentversionnumber = sReader.ReadToEnd
                 End Using
 
@@ -596,7 +594,7 @@ Module WebsiteLocker
                             cmd3.Dispose()
                             cnn2.Close()
                         Catch ex As Exception
-                            If (ex.Message.ToString.Contains("column Name is not unique")) Then
+                            If (ex.Message.Contains("column Name is not unique")) Then
                             Else
                                 MessageBox.Show(ex.Message)
                             End If
@@ -613,14 +611,14 @@ Module WebsiteLocker
                     Formlocked.ToolStripStatusLabel2.Text = LanguageResources.SitesStatusText & " " & SharedState.de
                     Formprincipale.ToolStripStatusLabel2.Text = LanguageResources.DatabaseStatusText & " " & SharedState.de
                 Else
-                    MessageBox.Show(LanguageResources.TitleText)
+                    MessageBox.Show(LanguageResources.NoUpdatesDialogText)
                 End If
 
             Else
-                MessageBox.Show(LanguageResources.ConfigValueOne)
+                MessageBox.Show(LanguageResources.NoConnectionDialogText)
             End If
         Catch ex As Exception
-            MessageBox.Show(LanguageResources.ConfigValueOne)
+            MessageBox.Show(LanguageResources.NoConnectionDialogText)
         End Try
     End Sub
 
@@ -628,60 +626,56 @@ Module WebsiteLocker
 
 #Region "Under the hood"
 
-    Public Sub SendReport(ByVal lock_type As String, ByVal status As String, ByVal lock_reason As String, ByVal lock_date As String)
+    Public Sub SendReport(ByVal website As String, ByVal reasons As String, ByVal lock_date As String, ByVal note As String)
         'Declare variables
-        Dim InternalUsername As String = My.Computer.Name.ToString
-        Dim InternalName As String = System.Net.Dns.GetHostName()
+        Dim ComputerName As String = My.Computer.Name
+        Dim HostName As String = System.Net.Dns.GetHostName()
         Try
-            Dim webAddress As String = IpAddress()
-            Dim subsplitted() As String = webAddress.Split("<"c)
+            Dim userInfo As String = IpAddress()
+            Dim subsplitted() As String = userInfo.Split("<"c)
             subsplitted(3) = subsplitted(3).Remove(0, 14)
             subsplitted(5) = subsplitted(5).Remove(0, 11)
 
             'Add the computer information
             Dim computerinfo As String
-            computerinfo = ErrorMessages.nj() + InternalUsername + ErrorMessages.nk() + InternalName + ErrorMessages.nl() + subsplitted(5)
+            computerinfo = ErrorMessages.nj() + ComputerName + ErrorMessages.nk() + HostName + ErrorMessages.nl() + subsplitted(5)
             Dim lockinfo As String
-            lockinfo = ErrorMessages.nm() + lock_type + ErrorMessages.nn() + status + ErrorMessages.no() + lock_reason + ErrorMessages.np() + lock_date
+            lockinfo = ErrorMessages.nm() + website + ErrorMessages.nn() + reasons + ErrorMessages.no() + lock_date + ErrorMessages.np() + note
             Dim totaltext As String
             totaltext = computerinfo + ErrorMessages.nq() + lockinfo
             ' Try to send the message.
             Dim client As New System.Net.WebClient()
             Using client
-                Dim LoginMail As New System.Collections.Specialized.NameValueCollection()
+                Dim reportValues As New System.Collections.Specialized.NameValueCollection()
 
-                LoginMail.Add(ErrorMessages.nr(), ErrorMessages.ns())
-                LoginMail.Add(ErrorMessages.nt(), ErrorMessages.nu())
-                LoginMail.Add(ErrorMessages.nv(), totaltext)
+                reportValues.Add(ErrorMessages.nr(), ErrorMessages.ns())
+                reportValues.Add(ErrorMessages.nt(), ErrorMessages.nu())
+                reportValues.Add(ErrorMessages.nv(), totaltext)
 
                 ' Build the email
-                Dim result As Byte() = client.UploadValues(ErrorMessages.nw(), ErrorMessages.nx(), LoginMail)
-                Dim response As String = (New System.Text.UTF8Encoding).GetString(result)
+                client.UploadValues(ErrorMessages.nw(), ErrorMessages.nx(), reportValues)
             End Using
 
             'Messagebox per il risultato, si può togliere
-            Dim answer As DialogResult
-            answer = MessageBox.Show(LanguageResources.ConfigValueSeven + vbCrLf + LanguageResources.ConfigValueNine + ": " + lock_type + vbCrLf + LanguageResources.ConfigValueTen + ": " + status, LanguageResources.ConfigValueEight)
+            MessageBox.Show(LanguageResources.SubmitDoneDialogText + vbCrLf + LanguageResources.WebsiteNameText + ": " + website + vbCrLf + LanguageResources.ReasonText + ": " + reasons, LanguageResources.SubmitThanksDialogText)
         Catch ex As Exception
-            MessageBox.Show(LanguageResources.ConfigValueOne)
+            MessageBox.Show(LanguageResources.NoConnectionDialogText)
         End Try
     End Sub
 
     ' Get the external ip address
     Private Function IpAddress() As String
         'Declare variables
-        Dim WebAdress As String = ""
+        Dim userInfo As String = ""
 
         'Instruct the web client to get the external ip address
         Dim request As HttpWebRequest = DirectCast(WebRequest.Create(ErrorMessages.ny()), HttpWebRequest)
-        Dim baseResponse As WebResponse = request.GetResponse
-        Dim httpResponse As HttpWebResponse = DirectCast(baseResponse, HttpWebResponse)
 
-        Using stream2 As StreamReader = New StreamReader(httpResponse.GetResponseStream)
-            WebAdress = stream2.ReadToEnd
+        Using stream2 As StreamReader = New StreamReader(request.GetResponse.GetResponseStream)
+            userInfo = stream2.ReadToEnd
         End Using
 
-        Return WebAdress
+        Return userInfo
     End Function
 
 #End Region
