@@ -133,7 +133,7 @@ Public Class SiteLocker
         End If
     End Sub
 
-    Private Sub OpzioniToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menu_opzioni.Click
+    Private Sub menu_opzioni_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menu_opzioni.Click
         My.Forms.Opzioni.ShowDialog()
     End Sub
 End Class
