@@ -1,7 +1,7 @@
 Module costanti
 
     ''' <summary>
-    ''' Shown in the Info form's title and label, replacing the designer text.
+    ''' Shown in the main window's and the Info form's titles and the Info label.
     ''' </summary>
     Public Const software_version As String = "0.20"
     Public Const software_name As String = "Zalvara SiteLocker"
